@@ -1,0 +1,56 @@
+Partial Class frmMainNew
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents PanelSend As System.Windows.Forms.Panel
+    Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
+    Friend WithEvents CtrLog1 As garverix.ctrLog
+    Friend WithEvents SplitContainer2 As System.Windows.Forms.SplitContainer
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents ArchivoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SalirToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CtrAgenda1 As garverix.ctrAgenda
+    Friend WithEvents SplitContainer3 As System.Windows.Forms.SplitContainer
+    Friend WithEvents CtrEnvioSMS1 As garverix.ctrEnvioSMS
+    Friend WithEvents CtrViewCuenta1 As garverix.ctrViewCuenta
+    Friend WithEvents CtrBandejaSalida1 As garverix.ctrBandejaSalida
+    Friend WithEvents SeleccionaBaseDeDatosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EliminarBaseDeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ImportarDatosDeUnaVersiónAnteriorToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents SalirToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContactosYListasToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContactosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ListasToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ImportarContactosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExportarContactosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MensajesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MensajesPredefinidosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HistoricoDeMensajesEnviadosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MensajesProgramadosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ImportaciónDeMesnajesManualToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExportaciónDeMensajesManualToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SaveFileDialog1 As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents CtrPublicidad1 As garverix.ctrPublicidad
+    Friend WithEvents HerramientasToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CuentasMelbetoSMSToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CuentasSMSPremiumToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents PreferenciasToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents LogDeHoyToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LogToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AyudaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AyudaToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FAQToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SugerenciasToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents NovedadesDeLaVersiónToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents IrAWwwdescomsmscomToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CondicionesDeUsoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ContactarConMelbetoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AcercaDeMelbetoSMSMensajesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+End Class
