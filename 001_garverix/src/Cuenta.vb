@@ -6,6 +6,13 @@ Public Class Cuenta
     Dim vdr As DataRow
     Dim EsNuevo As Boolean
     Dim _SMSRecibidos As SMSRecibidos
+    ''' <summary>Canal 0: the account sends through the Internet gateway (os_tipocanal.INTERNET).</summary>
+    Public Enum eCanal
+        sms = 0
+    End Enum
+    Public Enum eTipoCuenta
+        SMS = 0
+    End Enum
 
     Public Property SMSRecibidos() As SMSRecibidos
         Get
@@ -150,7 +157,7 @@ Public Class Cuenta
         Dim cri As New clsCrypt(clsCrypt.Providers.Rijndael)
         ' Only the password is stored encrypted. User and host are used as stored, and host falls
         ' back to "" when the column can't be read.
-        Dim clave As String = cri.Decrypt(vdr("clave"), "CLAVE_DE_CIFRADO")
+        Dim clave As String = cri.Decrypt(vdr("clave"), "ENCRYPTION_KEY_PLACEHOLDER")
         cri = Nothing
         Dim host As String = ""
         Try

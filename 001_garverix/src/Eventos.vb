@@ -52,6 +52,9 @@ Module Eventos
             MarcadoNoLecturaError = 37
             MensajesImapEliminado = 38
             MarcadoImapEliminado = 39
+            MarcarImapLeido = MarcadoLectura
+            MarcarImapNoleido = MarcadoNoLectura
+            SaldoReportado = CambioSaldo2
         End Enum
         ''' <summary>
         ''' Returna el modo y el texto

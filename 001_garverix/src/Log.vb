@@ -5,12 +5,25 @@ Module LOG
     Public log As New clsLogsEvent
     Public SaveLog As Boolean = False
 
+    Public Sub newLog(ByVal modoLog As clsLogsEvent.eModoLog, ByVal tipoLog As clsLogsEvent.eTipoLog, ByVal texto As String, Optional ByVal ex As Exception = Nothing)
+        log.newLog(modoLog, tipoLog, texto, ex)
+    End Sub
+
     Public Class clsLogsEvent
         Event LogAPP(ByVal tipoLog As eTipoLog, ByVal texto As String)
 
         Enum eModoLog
             viewapp = 1
             savefile = 2
+            messagebox = 4
+            both = viewapp Or savefile
+            ALL = viewapp Or savefile Or messagebox
+            logfile = savefile
+            soloerrores = savefile
+            infoapp = viewapp
+            viewdebug = viewapp
+            showFileDebug = savefile
+            sendMessageProgram = messagebox
         End Enum
 
         ''' <summary>
@@ -32,6 +45,7 @@ Module LOG
 
                 newLog(eModoLog.savefile, tipoLog, texto, ex)
             End If
+            If modoLog And eModoLog.messagebox Then MsgBox(texto, IIf(tipoLog = eTipoLog._Error, MsgBoxStyle.Critical, IIf(tipoLog = eTipoLog._Warning, MsgBoxStyle.Exclamation, MsgBoxStyle.Information)), ApplicationName)
 
 
             If modoLog And eModoLog.savefile Then

@@ -268,7 +268,7 @@ Public Class clsSendSMS
         sms.Usuario = cuenta.DR("usuario")
         Dim cript As New clsCrypt(clsCrypt.Providers.Rijndael)
         ' The stored password is decrypted here before it is handed to the library.
-        sms.Clave = cript.Decrypt(cuenta.DR("clave"), "CLAVE_CIFRADO_PLACEHOLDER")
+        sms.Clave = cript.Decrypt(cuenta.DR("clave"), "ENCRYPTION_KEY_PLACEHOLDER")
         ' Codcli is optional; if it cannot be read, CodId keeps its default.
         Try
             sms.CodId = cuenta.DR("Codcli")

@@ -42,7 +42,7 @@ Public Class clsUpLoadMultimedia
         Dim http As New clsHTTP
         Dim enc As New clsCrypt(clsCrypt.Providers.Rijndael)
 
-        Res = http.RequestHTTP("https://platform.example/dms/prerequisitos.php", clsHTTP.TPOST.PETICION_POST, "u=" & cuenta.DR("usuario") & "&p=" & enc.Decrypt(cuenta.DR("clave"), "<ENCRYPTION_KEY>") & "&s=DMS", 30000)
+        Res = http.RequestHTTP("https://platform.example/dms/prerequisitos.php", clsHTTP.TPOST.PETICION_POST, "u=" & cuenta.DR("usuario") & "&p=" & enc.Decrypt(cuenta.DR("clave"), "ENCRYPTION_KEY_PLACEHOLDER") & "&s=DMS", 30000)
         enc = Nothing
         If Res.fallo Then
             structResp.HayError = True
@@ -107,7 +107,7 @@ Public Class clsUpLoadMultimedia
 
         ' WebClient.UploadFile throws WebException on network or HTTP failure, and that exception
         ' leaves this method instead of setting NumError.
-        Dim response As Byte() = client.UploadFile("https://platform.example/dms/upload.php?u=" & cuenta.DR("usuario") & "&p=" & enc.Decrypt(cuenta.DR("clave"), "<ENCRYPTION_KEY>") & "&s=DMS", _fileUpload)
+        Dim response As Byte() = client.UploadFile("https://platform.example/dms/upload.php?u=" & cuenta.DR("usuario") & "&p=" & enc.Decrypt(cuenta.DR("clave"), "ENCRYPTION_KEY_PLACEHOLDER") & "&s=DMS", _fileUpload)
         enc = Nothing
 
         'Buscamos el code de envio a las plataformas

@@ -429,7 +429,7 @@ Public Class clsCreateMDB
                 ' the INSERT below would hit a duplicate key.
                 bbdd.Consulta3("Delete From Configuracion WHERE clave=""padmin""")
             End If
-            bbdd.Consulta3("INSERT INTO Configuracion values (""padmin"",""" & cs.Encrypt(Fecha, "ENCRYPTION_KEY") & """)")
+            bbdd.Consulta3("INSERT INTO Configuracion values (""padmin"",""" & cs.Encrypt(Fecha, "yhabbazn") & """)")
             If (bbdd.ErrorMensajes.HayError) Then
                 MsgBox("Error Grave al agregar al configurar parametros de configuración en la Base de Datos." & vbCrLf & "Es posible que el programa no funcione correctamente." & vbCrLf & bbdd.ErrorMensajes.mensaje & vbCrLf & _
                       "Pongase en contacto con soporte@smsejemplo.example notificando este error para subsanarlo.", MsgBoxStyle.Critical, ApplicationName())

@@ -11,6 +11,7 @@ Public Module Conexiones
     Public BBDD As New clsBBDD
     Public BBDDSMSPremium As New clsBBDD
     Public BBDDEnvio As New clsBBDD
+    Public Class clsConfig : Inherits garverix.clsConfig : End Class
 End Module
 
 ''' <summary>

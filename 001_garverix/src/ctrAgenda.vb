@@ -639,7 +639,7 @@ Public Class ctrAgenda
             Dim Texto As String = ""
             If sender.SelectedItems.count > 1 Then
                 For Each lt As ListViewItem In sender.SelectedItems
-                    Dim l As New Lista(lt.Tag("idlistacontactos"))
+                    Dim l As New Lista(CLng(lt.Tag("idlistacontactos")))
                     Texto &= "; " & lt.Text & " <" & l.Contactos.Count & " contactos>"
                 Next
                 If Texto.Length > 2 Then
@@ -671,7 +671,7 @@ Public Class ctrAgenda
         End If
     End Sub
     Private Sub UsrListView2_Activo(ByVal lt As System.Windows.Forms.ListViewItem)
-        Dim l As New Lista(lt.Tag("idlistacontactos"))
+        Dim l As New Lista(CLng(lt.Tag("idlistacontactos")))
         Call Eventos.evento.newLog(Eventos.clsEvent.eModoEvent.AddContactoEnEnvio, lt.Text & " <" & l.Contactos.Count & " contactos>")
 
     End Sub

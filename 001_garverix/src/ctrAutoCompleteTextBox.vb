@@ -59,7 +59,7 @@ Public Class ctrAutoCompleteTextBox
                                     str.Append(item.Text & "; ")
                                 End If
                             Else
-                                listaagenda = New Lista(item.Tag("idlistacontactos"))
+                                listaagenda = New Lista(CLng(item.Tag("idlistacontactos")))
                                 str.Append(" <" & listaagenda.Contactos.Count & " contactos>" & item.Text & "; ")
                             End If
                         Else
@@ -70,7 +70,7 @@ Public Class ctrAutoCompleteTextBox
                                     str.Append(item.Text & "; ")
                                 End If
                             Else
-                                listacontactos = New Lista(item.Tag("idlistacontactos"))
+                                listacontactos = New Lista(CLng(item.Tag("idlistacontactos")))
                                 str.Append(" <" & listacontactos.Contactos.Count & " contactos>" & item.Text & "; ")
                             End If
                         End If
@@ -204,7 +204,7 @@ Public Class ctrAutoCompleteTextBox
                             ElseIf ListViewAgendaActiva.Name = "UsrListView2" Then
                                 ' One Lista is built for each matching list on every key release,
                                 ' just to count its contacts.
-                                listaItem = New Lista(item.Tag("idlistacontactos"))
+                                listaItem = New Lista(CLng(item.Tag("idlistacontactos")))
                                 Me.ListBox1.Items.Add(item.Text & " <" & listaItem.Contactos.Count & " contactos>")
                             Else
                                 Me.ListBox1.Items.Add(item.Text)

@@ -235,7 +235,7 @@ Public Class ctrBandejaEntrada
             tn = TreeView1.SelectedNode
             ' Rebuilds the account from its id before receiving. On the root node the Tag is
             ' Nothing, and that exception is swallowed like any other.
-            tn.Tag = New SMSPremium.CuentaSMSPremium(CType(tn.Tag, SMSPremium.CuentaSMSPremium).DR("idCuentaSMSPremium"))
+            tn.Tag = New SMSPremium.CuentaSMSPremium(CLng(CType(tn.Tag, SMSPremium.CuentaSMSPremium).DR("idCuentaSMSPremium")))
             CType(tn.Tag, SMSPremium.CuentaSMSPremium).RecibirMensajes()
         Catch ex As Exception
 

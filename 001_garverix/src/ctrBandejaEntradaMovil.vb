@@ -86,7 +86,7 @@ Public Class ctrBandejaEntradaMovil
             Dim cs As Cuentas = New Cuentas
             Dim hayActivas As Boolean = False
             For Each c As Cuenta In cs
-                If c.Canal = SecurityD.Cuenta.TiposLogin.Wap Then
+                If c.Canal = os_tipocanal.INTERNET Then
                     hayActivas = True
                     Exit For
                 End If
@@ -188,7 +188,7 @@ Public Class ctrBandejaEntradaMovil
     ''' </summary>
     Private Sub nuevoMensaje(ByVal id As Long, ByVal from As String, ByVal mensaje As String)
         Dim lt As ListViewItem
-        lt = UsrListView1.Items.Add(Now, 5)
+        lt = UsrListView1.Items.Add(CStr(Now), 5)
         Dim c As Contacto = New Contacto(from, False, False, 0)
         If c.DR Is Nothing Then
             If from.StartsWith("6") AndAlso from.Length = 9 Then

@@ -386,7 +386,7 @@ Public Class ctrBandejaSalida
     End Sub
     Public Sub addMensajeTexto(ByVal idBandejaSalida As Long, ByVal idcuenta As Long, ByVal destinatario As String, ByVal mensaje As String, ByVal fecha As Date, Optional ByVal TipoMensaje As Integer = 1, Optional ByVal remitente As String = "")
         Dim LI As ListViewItem
-        LI = UsrListView1.Items.Add(fecha, TipoMensaje + 2)
+        LI = UsrListView1.Items.Add(CStr(fecha), TipoMensaje + 2)
         LI.Tag = idBandejaSalida
 
         Dim c As New Contacto(destinatario, False, True, 0)
@@ -1183,7 +1183,7 @@ Public Class ctrBandejaSalida
                     For Each lt As ListViewItem In Me.UsrListView1.Items
                         ' Each row is deleted through MensajeBandejaSalida and is removed from the
                         ' list only if that delete succeeds.
-                        Dim msm As New BandejaSalida.MensajeBandejaSalida(lt.Tag)
+                        Dim msm As New BandejaSalida.MensajeBandejaSalida(CLng(lt.Tag))
                         msm.delete()
                         If Not msm.update.HayError Then
                             lt.Remove()

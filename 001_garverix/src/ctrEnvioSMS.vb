@@ -1816,7 +1816,7 @@ Public Class ctrEnvioSMS
             Exit Sub
         End If
 
-        Dim tp As New TareaProgramada.TareaProgramada(CtrEnviarProgramado1.UsrListView1.SelectedItems(0).Tag)
+        Dim tp As New TareaProgramada.TareaProgramada(CLng(CtrEnviarProgramado1.UsrListView1.SelectedItems(0).Tag))
 
         If tp.DR Is Nothing Then
             If Not _enviarEnSilencio Then
@@ -2525,14 +2525,14 @@ Public Class ctrEnvioSMS
                 f.EmailAcuse()
                 f.ShowDialog()
 
-                _CTA = New Cuenta(_CTA.DR("idCuenta"))
+                _CTA = New Cuenta(CLng(_CTA.DR("idCuenta")))
             ElseIf _CTA.DR("EmailAcuse") = "" Then
                 MsgBox("Especifique la dirección de correo de Acuse de Recibo.", MsgBoxStyle.Exclamation, ApplicationName)
                 Dim f As New frmCuenta
                 f.IdCuenta = _CTA.DR("idcuenta")
                 f.EmailAcuse()
                 f.ShowDialog()
-                _CTA = New Cuenta(_CTA.DR("idCuenta"))
+                _CTA = New Cuenta(CLng(_CTA.DR("idCuenta")))
 
             End If
 

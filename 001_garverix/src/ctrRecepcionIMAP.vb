@@ -81,7 +81,7 @@ Public Class ctrRecepcionIMAP
         Dim clave As String
         Dim _clsX16 As New clsCrypt(clsCrypt.Providers.Rijndael)
         ' The password is stored encrypted in the account row and is decrypted just before login.
-        clave = _clsX16.Decrypt(_CT.DR("clave"), "CLAVE_CIFRADO_PLACEHOLDER")
+        clave = _clsX16.Decrypt(_CT.DR("clave"), "ENCRYPTION_KEY_PLACEHOLDER")
         _clsX16 = Nothing
 
 

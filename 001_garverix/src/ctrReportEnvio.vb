@@ -31,7 +31,7 @@ Public Class ctrReportEnvio
             x.Usuario = .DR.Item("usuario")
             Dim cr As New clsCrypt(clsCrypt.Providers.Rijndael)
             ' The stored password is encrypted and is decrypted only to fill in the request.
-            x.Clave = cr.Decrypt(.DR.Item("clave"), "CRYPT_KEY_PLACEHOLDER")
+            x.Clave = cr.Decrypt(.DR.Item("clave"), "ENCRYPTION_KEY_PLACEHOLDER")
             cr = Nothing
             x.CodCli = .DR.Item("codcli")
         End With

@@ -51,7 +51,7 @@ Public Class ctrReportMensajes
         Dim xml As New dcXMLSend.XMLSendClass
         xml.Usuario = _cta.DR("usuario")
         Dim crypt As New clsCrypt(clsCrypt.Providers.Rijndael)
-        xml.Clave = crypt.Decrypt(_cta.DR("clave"), "YOUR_CRYPT_KEY")
+        xml.Clave = crypt.Decrypt(_cta.DR("clave"), "ENCRYPTION_KEY_PLACEHOLDER")
         crypt = Nothing
         xml.CodCli = _cta.DR("codcli")
 

@@ -1141,7 +1141,7 @@ Public Class ctrSMSRecibidos
         AddHandler onf.Filtrado, AddressOf Filtrado
 
 
-        onf.cargar(_Filtro.MaxLine, _Filtro.Telefono, _Filtro.Telefono, _Filtro.FechaIni, _Filtro.FechaFin, _Filtro.noleidos)
+        onf.cargar(_Filtro.MaxLine, _Filtro.Telefono, _Filtro.Texto, _Filtro.FechaIni, _Filtro.FechaFin, _Filtro.noleidos)
         onf.ShowDialog()
 
         ' Filtrado is raised while the dialog is open. The handler is detached afterwards so the

@@ -252,7 +252,7 @@ Public Class frmBlueToothPerfil
                     lv = Nothing
             End If
             End If
-        Catch ez As Security.SecurityException
+        Catch ez As System.Security.SecurityException
             Try
                 ' Without registry rights, every port from the framework list gets the serial icon
                 ' and Tag True.

@@ -103,7 +103,7 @@ Public Class frmConfig
         Dim tmp As String
         ds = bbdd.consulta("SELECT valor FROM Configuracion WHERE clave=""padmin""")
         Dim cry As New clsCrypt(clsCrypt.Providers.Rijndael)
-        tmp = cry.Decrypt(CStr(ds.Tables(0).Rows(0)("valor")), "CLAVE_CIFRADO")
+        tmp = cry.Decrypt(CStr(ds.Tables(0).Rows(0)("valor")), "yhabbazn")
         ' The stored value is the "fini" value followed by the password (see the save in
         ' btnAceptar_Click); only what follows the first ten characters is shown. Tag keeps the
         ' loaded password so the save can tell whether it changed.
@@ -210,7 +210,7 @@ Public Class frmConfig
                 ' The password is stored with the current "fini" value in front, which is the
                 ' prefix the load step skips with Mid(tmp, 11).
                 Conexiones.BBDD.consulta("UPDATE configuracion SET valor=""" & _
-                                         cry.Encrypt(CStr(ds.Tables(0).Rows(0)("valor") & Me.txtPassAdmin.Text), "CLAVE_CIFRADO") & _
+                                         cry.Encrypt(CStr(ds.Tables(0).Rows(0)("valor") & Me.txtPassAdmin.Text), "yhabbazn") & _
                                          """ WHERE clave=""padmin""")
                 LOG.log.newLog(LOG.clsLogsEvent.eModoLog.savefile, LOG.clsLogsEvent.eTipoLog._Info, "Modificado parametro de configuración: Contraseña Administrador", Nothing)
                 cry = Nothing

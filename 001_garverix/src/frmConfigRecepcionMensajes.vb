@@ -226,7 +226,7 @@ Public Class frmConfigRecepcionMensajes
 
                 Dim u As String = CType(cuentaSel.DR("usuario"), String)
                 Dim crypt As New clsCrypt(clsCrypt.Providers.Rijndael)
-                Dim p As String = crypt.Decrypt(CStr(cuentaSel.DR("clave")), "CRYPT_KEY_PLACEHOLDER")
+                Dim p As String = crypt.Decrypt(CStr(cuentaSel.DR("clave")), "ENCRYPTION_KEY_PLACEHOLDER")
                 crypt = Nothing
 
                 Dim rauth As clsReceiverSMS.RAuth = Me.imap.conectar(u, p)

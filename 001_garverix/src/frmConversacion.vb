@@ -282,7 +282,7 @@ Public Class frmConversacion
         Dim objCuenta As Cuenta
         objMelbetoXML.Usuario = objCuenta.DR.Item("usuario")
         Dim objCrypt As New clsCrypt(clsCrypt.Providers.Rijndael)
-        objMelbetoXML.Clave = objCrypt.Decrypt(objCuenta.DR.Item("clave"), "<CLAVE_CIFRADO>")
+        objMelbetoXML.Clave = objCrypt.Decrypt(objCuenta.DR.Item("clave"), "ENCRYPTION_KEY_PLACEHOLDER")
         Try
             objMelbetoXML.CodId = objCuenta.DR.Item("Codcli")
         Catch ex As Exception

@@ -24,7 +24,7 @@ Public Class frmCuenta
             Dim c As New Cuenta(Value)
             Me.Text = "Cuenta - " & c.DR("NombreDeCuenta")
             Dim crypt As New clsCrypt(clsCrypt.Providers.Rijndael)
-            txtPassword.Text = crypt.Decrypt(c.DR("clave"), "CRYPT_KEY_PLACEHOLDER")
+            txtPassword.Text = crypt.Decrypt(c.DR("clave"), "ENCRYPTION_KEY_PLACEHOLDER")
             crypt = Nothing
             txtNombreCuenta.Text = c.DR("NombreDeCuenta")
             txtMensajeInicial.Text = c.DR("TextInicio")
@@ -111,7 +111,7 @@ Public Class frmCuenta
         Dim c As New Cuenta(_IdCuenta)
         c.DR("usuario") = txtUsuario.Text.Trim
         Dim crypt As New clsCrypt(clsCrypt.Providers.Rijndael)
-        c.DR("clave") = crypt.Encrypt(txtPassword.Text, "CRYPT_KEY_PLACEHOLDER")
+        c.DR("clave") = crypt.Encrypt(txtPassword.Text, "ENCRYPTION_KEY_PLACEHOLDER")
         crypt = Nothing
         ' codcli stays 0 unless IdClient is numeric; an exception while reading it also leaves 0.
         c.DR("codcli") = 0

@@ -25,7 +25,7 @@ Public Class frmCuentaGoogle
             Dim _decrypter As New clsCrypt(clsCrypt.Providers.Rijndael)
             ' Provider and key must match the ones used to encrypt in btnAceptar_Click, or a saved
             ' password can no longer be read back.
-            Me.txtGooglePassword.Text = _decrypter.Decrypt(_cuentas(0).DR("clave"), "h34byh6xs32m")
+            Me.txtGooglePassword.Text = _decrypter.Decrypt(_cuentas(0).DR("clave"), "ENCRYPTION_KEY_PLACEHOLDER")
             _decrypter = Nothing
             Me.btnEliminar.Visible = True
         End If
@@ -68,7 +68,7 @@ Public Class frmCuentaGoogle
         _cuentaGoogle.DR("mail") = Me.txtGoogleMail.Text
         Dim _crypter As New clsCrypt(clsCrypt.Providers.Rijndael)
         ' Keep this provider and key in step with the decrypt call in the Load handler.
-        _cuentaGoogle.DR("clave") = _crypter.Encrypt(Me.txtGooglePassword.Text, "h34byh6xs32m")
+        _cuentaGoogle.DR("clave") = _crypter.Encrypt(Me.txtGooglePassword.Text, "ENCRYPTION_KEY_PLACEHOLDER")
         _crypter = Nothing
         Dim res As Conexiones.MessageDB = _cuentaGoogle.update
         If res.HayError = False Then

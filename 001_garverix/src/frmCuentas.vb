@@ -146,7 +146,7 @@ Public Class frmCuentas
             Dim lt As ListViewItem
             Dim g As Boolean = False
             For Each lt In Me.UsrListView1.SelectedItems
-                Dim c As New garverix.Cuenta(lt.Tag)
+                Dim c As New garverix.Cuenta(CLng(lt.Tag))
                 ' Principal accounts are skipped with a warning, while the other selected accounts
                 ' are still deleted.
                 If c.DR("Principal") Then
@@ -167,7 +167,7 @@ Public Class frmCuentas
         Me.Cursor = Cursors.WaitCursor
         Dim lt As ListViewItem
         For Each lt In Me.UsrListView1.Items
-            Dim c As New garverix.Cuenta(lt.Tag)
+            Dim c As New garverix.Cuenta(CLng(lt.Tag))
             Dim s As clsSendSMS = c.sms
             s.getSaldo()
             ' Only an authenticated reply is stored. A blank movil from the service leaves the

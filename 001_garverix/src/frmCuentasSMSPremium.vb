@@ -96,7 +96,7 @@ Public Class frmCuentasSMSPremium
             Dim cta As CuentaSMSPremium
             Dim lt As ListViewItem
             For Each lt In UsrListView1.SelectedItems
-                cta = New CuentaSMSPremium(lt.Tag)
+                cta = New CuentaSMSPremium(CLng(lt.Tag))
                 ' Listeners hear about each account before its delete runs.
                 RaiseEvent DeleteCuentaSMSPremium(lt.Tag)
                 cta.delete()

@@ -97,7 +97,7 @@ Public Class frmEditMensajeUrlWap
                 ":wp:" & Me.CtrEnvioUrlWAP1.txtTitulo.Text
             tmpMensaje.DR("idcuenta") = CType(Me.ComboBox1.SelectedItem, Cuenta).DR("idcuenta")
             tmpMensaje.DR("remitente") = Me.ComboBox2.Text
-            Dim d As dcXMLSendNet.XMLEnvio
+            Dim d As Conexiones.MessageDB
             d = tmpMensaje.update()
             ' On error the list row keeps its old text. The dialog closes either way.
             If d.HayError Then

@@ -73,7 +73,7 @@ Public Class frmEventos
         If MsgBox("¿Está seguro que desea eliminar las tareas seleccionadas?", MsgBoxStyle.Critical Or MsgBoxStyle.YesNo Or MsgBoxStyle.Question, ApplicationName) = MsgBoxResult.Yes Then
             Dim tarea As garverix.TareaProgramada.TareaProgramada
             For Each lt As ListViewItem In UsrListView1.SelectedItems
-                tarea = New garverix.TareaProgramada.TareaProgramada(lt.Tag)
+                tarea = New garverix.TareaProgramada.TareaProgramada(CLng(lt.Tag))
                 tarea.delete()
                 lt.Remove()
             Next

@@ -369,7 +369,7 @@ Partial Public Class frmImportContact
                 TablaNombres = New DataTable
                 TablaNombres.Columns.Add("idContacto")
                 TablaNombres.Columns.Add("nombre")
-                Dim ds As DataSet = dcXMLSendNet.Conexiones.BBDD.consulta("select idcontacto,nombre,apellidos,movil from contactos")
+                Dim ds As DataSet = Conexiones.BBDD.consulta("select idcontacto,nombre,apellidos,movil from contactos")
                 Dim dr As DataRow
                 Dim drt As DataRow
                 Dim nombre As String

@@ -63,6 +63,18 @@ Partial Public Class frmMainNew
             fmConfig.ShowDialog(Me)
         End If
     End Sub
+
+    Private Sub importarMensajesManuales()
+        If SecurityD.SolicitarAcceso And Not _EstamosEnviando Then
+            Dim fm As New frmImportMensajesManual
+            fm.Form = Me
+            fm.IdCuentaUsada = CtrViewCuenta1.idCuenta
+            AddHandler fm.changeContactos, Sub() Eventos.evento.newLog(Eventos.clsEvent.eModoEvent.CambioContactos, "")
+            AddHandler fm.changeListas, Sub() Eventos.evento.newLog(Eventos.clsEvent.eModoEvent.CambioLista, "")
+            AddHandler fm.changeBandejaSalida, Sub() Eventos.evento.newLog(Eventos.clsEvent.eModoEvent.bandejasalida, "")
+            fm.ShowDialog(Me)
+        End If
+    End Sub
 #End Region
 
     Private Sub ReEnviarMensajeEnviado(ByVal destinatario As String, ByVal mensaje As String, ByVal tipoMensaje As Integer)

@@ -184,7 +184,7 @@ Public Class frmMensajesEnviados
         Dim l As ListViewItem
         ' Rows are only deleted in the database here. The list is rebuilt once, after the loop.
         For Each l In Me.UsrListView1.SelectedItems
-            Dim mens As New garverix.BandejaEnviados.MensajeEnviados(l.Tag)
+            Dim mens As New garverix.BandejaEnviados.MensajeEnviados(CLng(l.Tag))
             mens.delete()
         Next
         Me.Cursor = Cursors.Default
@@ -193,7 +193,7 @@ Public Class frmMensajesEnviados
 
     Private Sub ReEnviar()
         Try
-            Dim mens As New garverix.BandejaEnviados.MensajeEnviados(Me.UsrListView1.SelectedItems(0).Tag)
+            Dim mens As New garverix.BandejaEnviados.MensajeEnviados(CLng(Me.UsrListView1.SelectedItems(0).Tag))
             ' Any failure, including an empty selection, is swallowed. In that case the form stays
             ' open and no event is raised.
             RaiseEvent ReenviadosMensajes(mens.DR("Destinatario"), mens.DR("mensaje"), mens.DR("idtipomensaje"))
@@ -204,7 +204,7 @@ Public Class frmMensajesEnviados
 
     Private Sub ReEnviarSoloTexto()
         Try
-            Dim mens As New garverix.BandejaEnviados.MensajeEnviados(Me.UsrListView1.SelectedItems(0).Tag)
+            Dim mens As New garverix.BandejaEnviados.MensajeEnviados(CLng(Me.UsrListView1.SelectedItems(0).Tag))
             ' The empty recipient makes the listener reuse only the message text and its type.
             RaiseEvent ReenviadosMensajes("", mens.DR("mensaje"), mens.DR("idtipomensaje"))
 

@@ -104,7 +104,7 @@ Public Class frmMensajesPredefinidos
         If MsgBox("¿Está seguro que desea eliminar los mensajes seleccionados?", MsgBoxStyle.YesNo + MsgBoxStyle.Exclamation, ApplicationName) = MsgBoxResult.Yes Then
 
             For Each lt In Me.UsrListView1.SelectedItems
-                mp = New MensajePredefinido(lt.Tag)
+                mp = New MensajePredefinido(CLng(lt.Tag))
                 mp.delete()
 
 

@@ -68,8 +68,8 @@ Public Class frmSelectDestinario
                     ' Duplicates are checked on the typed number and again on NuevoMovil, since
                     ' validation may rewrite it; Fallo = 2 drops the number with only a log entry.
                     If moviles.ContainsKey(movil) = False Then
-                        Dim vm As New clases.clsValidacionMovil
-                        Dim rtn As clases.clsValidacionMovil.VMovil = vm.validandoMovil(movil)
+                        Dim vm As New clsValidacionMovil
+                        Dim rtn As clsValidacionMovil.VMovil = vm.validandoMovil(movil)
                         If rtn.Fallo = 2 Then
                             LOG.log.newLog(LOG.clsLogsEvent.eModoLog.viewapp, LOG.clsLogsEvent.eTipoLog._Warning, "El número " & movil & " no es valido: " & rtn.mensaje, Nothing)
                         Else

@@ -17,11 +17,12 @@ Public Class XMLSendClass
 #Region " Declaraciones "
 
     ''' <summary>
-    ''' Values are not in numeric order, and 4 is declared after 5. Each path sets one value. Ok is
-    ''' set once a reply is parsed, even if authentication failed. Conexion is set when the HTTP
-    ''' request fails. Conexion500ConSaldo is set on an HTTP 500 when a probe request still
-    ''' authenticates. TramaXML is set on an XmlException while parsing, TramaXML2 on any other
-    ''' parsing exception, and DatosEnviados when SendXML builds an empty request.
+    ''' Values are not in numeric order, and 4 is declared after 5. Each path sets one value. The
+    ''' program compares only with the Error* values, so only Ok and those are set now:
+    ''' ErrorBloqueante when the HTTP request fails (or an HTTP 500 whose probe does not authenticate),
+    ''' ErrorServidor on an HTTP 500 whose probe authenticates or a reply that cannot be read,
+    ''' ErrorSolicitud for an empty request, ErrorCredenciales when authentication is refused and
+    ''' ErrorMensaje when it is accepted but some message is not. Ok stays for a fully accepted reply.
     ''' </summary>
     Public Enum TipoEvento As Integer
         Ok = 0
@@ -30,6 +31,11 @@ Public Class XMLSendClass
         TramaXML2 = 3
         Conexion500ConSaldo = 5
         DatosEnviados = 4
+        ErrorCredenciales = 6
+        ErrorServidor = 7
+        ErrorSolicitud = 8
+        ErrorBloqueante = 9
+        ErrorMensaje = 10
     End Enum
 
     Public Structure MensajeSalida
@@ -97,6 +103,7 @@ Public Class XMLSendClass
     Private mvarGetRemitentes As Boolean = False
     Private _Remitentes As XMLRemitentes
     Private _FalloInternet As Boolean = False
+    Private _EsSondeo As Boolean = False
     Private mvarIdEnvioExt As String
     Private _acuserecibo As String = ""
     Dim _ResultadoLista As ListaSalida
@@ -611,10 +618,11 @@ Public Class XMLSendClass
             response = "Fallo el envio, Error: " & _resp.ex.Message
             ' On an HTTP 500, a second instance sends a one-message probe with the same user, key,
             ' URL and App. If the probe authenticates (Resultado "1"), the error is reported as
-            ' Conexion500ConSaldo instead of Conexion. The match is a lowercase substring test on
+            ' ErrorServidor instead of ErrorBloqueante. The match is a lowercase substring test on
             ' the exception text.
-            If InStr(_resp.ex.Message.ToLower, "(500) internal server error") > 0 Then
+            If InStr(_resp.ex.Message.ToLower, "(500) internal server error") > 0 And Not _EsSondeo Then
                 Dim m As New XMLSendClass
+                m._EsSondeo = True ' a probe never probes again
                 m.Usuario = Usuario
                 m.Clave = Clave
                 m.URL = URL
@@ -624,14 +632,14 @@ Public Class XMLSendClass
                 m.XMLMensajes.Add("1", "xxx", "", "", "")
                 m.SendXML()
                 If m.RXAutentificacion.Resultado = "1" Then
-                    _Salida.Evento = TipoEvento.Conexion500ConSaldo
+                    _Salida.Evento = TipoEvento.ErrorServidor
                     _Salida.Mensaje = "Error de conexión."
                 Else
-                    _Salida.Evento = TipoEvento.Conexion
+                    _Salida.Evento = TipoEvento.ErrorBloqueante
                     _Salida.Mensaje = "Error de conexión."
                 End If
             Else
-                _Salida.Evento = TipoEvento.Conexion
+                _Salida.Evento = TipoEvento.ErrorBloqueante
                 _Salida.Mensaje = "Error de conexión."
             End If
 
@@ -668,7 +676,7 @@ Public Class XMLSendClass
         Else
 
             _Salida.Mensaje = ""
-            _Salida.Evento = TipoEvento.DatosEnviados
+            _Salida.Evento = TipoEvento.ErrorSolicitud
 
             Notify.Eventos.newEvento(clsEventos.tipoEvento.ProcesoFinalizado, clsEventos.tipoEstadoEvento.info_, " No hay datos para Enviar", Nothing)
             FinalizeEvents()
@@ -833,17 +841,16 @@ Public Class XMLSendClass
                 Notify.Eventos.newEvento(clsEventos.tipoEvento.ProcesoFinalizado, clsEventos.tipoEstadoEvento.error_, RXAutentificacion.Comentario, Nothing)
 
             End If
-            ' Ok is set whenever the reply was parsed, including when authentication failed.
-            ' Callers must check RXAutentificacion.Resultado to know whether the server accepted
-            ' the request.
-            _Salida.Evento = TipoEvento.Ok
+            ' Once the reply is parsed: ErrorCredenciales if authentication failed, ErrorMensaje if
+            ' some message was not accepted, Ok otherwise.
+            _Salida.Evento = IIf(Trim(RXAutentificacion.Resultado) <> "1", TipoEvento.ErrorCredenciales, IIf(totok < Coleccion.Count, TipoEvento.ErrorMensaje, TipoEvento.Ok))
             _Salida.Mensaje = ""
         Catch ex As XmlException
             Notify.Eventos.newEvento(clsEventos.tipoEvento.ProcesoFinalizado, clsEventos.tipoEstadoEvento.error_, "Error al conectar con la plataforma", ex)
-            _Salida.Evento = TipoEvento.TramaXML
+            _Salida.Evento = TipoEvento.ErrorServidor
             _Salida.Mensaje = "Error de conexión."
         Catch ex As Exception
-            _Salida.Evento = TipoEvento.TramaXML2
+            _Salida.Evento = TipoEvento.ErrorServidor
             _Salida.Mensaje = "Error de conexión."
             Notify.Eventos.newEvento(clsEventos.tipoEvento.ProcesoFinalizado, clsEventos.tipoEstadoEvento.error_, "Error al conectar con la plataforma", ex)
         End Try
