@@ -53,6 +53,7 @@ Public Class clsPerfilesMoviles
             ' File.Create empties an existing file first. Encoding.Default, the system ANSI code
             ' page, must match the one loadPerfil reads with.
             Dim w As New IO.StreamWriter(IO.File.Create(_path & _nombrePerfil), System.Text.Encoding.Default)
+            w.NewLine = vbCrLf
             For Each key As String In _Datos.Keys
                 ' Values must not contain tabs or line breaks, or the line will not load back as a
                 ' single pair.

@@ -1,4 +1,5 @@
-Imports System.Data.OleDb
+Imports Jet.OleDb
+Imports OleDb = Jet.OleDb
 Imports System.Windows.Forms
 Imports LOG
 

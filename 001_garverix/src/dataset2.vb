@@ -4,5 +4,5 @@
 Public Class dataset2
     Inherits System.Data.DataSet
     Public DB As clsBBDD
-    Public DA As System.Data.OleDb.OleDbDataAdapter
+    Public DA As Jet.OleDb.OleDbDataAdapter
 End Class

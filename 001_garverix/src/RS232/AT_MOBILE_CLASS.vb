@@ -1,5 +1,6 @@
 Imports System
 Imports System.IO.Ports
+Imports SerialPort = PuertoSerie.SerialPort
 Imports System.Threading
 Imports System.Text
 Imports Microsoft.VisualBasic
@@ -326,7 +327,7 @@ Namespace RS232
                 End Select
                 Encodificacion = System.Text.Encoding.ASCII
 
-                Me.RS232 = My.Computer.Ports.OpenSerialPort(port)
+                Me.RS232.Open()
                 Me.RS232.Encoding = Encodificacion
                 Me.RS232.WriteTimeout = 2000
                 Me.RS232.NewLine = vbCrLf
