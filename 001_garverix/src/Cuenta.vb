@@ -14,6 +14,15 @@ Public Class Cuenta
         SMS = 0
     End Enum
 
+    ''' <summary>Two objects of the same account row are one account, so a list finds the one it holds.</summary>
+    Public Overrides Function Equals(ByVal obj As Object) As Boolean
+        Return TypeOf obj Is Cuenta AndAlso vdr IsNot Nothing AndAlso CType(obj, Cuenta).vdr IsNot Nothing AndAlso vdr("idcuenta").Equals(CType(obj, Cuenta).vdr("idcuenta"))
+    End Function
+
+    Public Overrides Function GetHashCode() As Integer
+        Return 0
+    End Function
+
     Public Property SMSRecibidos() As SMSRecibidos
         Get
             ' Created on first use from this row's idcuenta, then reused until replaced through
