@@ -30,6 +30,7 @@ Public Class clsHTTP
                 s = w.GetResponseStream()
                 sr = New IO.StreamReader(s, g)
                 result = sr.ReadToEnd()
+                w.Close()
                 res.fallo = False
                 res.ContenidoWeb = result
                 Return res
