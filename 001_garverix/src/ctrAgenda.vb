@@ -921,7 +921,7 @@ Public Class ctrAgenda
     End Sub
     Private Sub btnEditGrupo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEditGrupo.Click
         Dim f As New frmLista
-        f.IdLista = _GrupoLocales(cmbGruposLocal.SelectedIndex - 2)
+        f.IdLista = _GrupoLocales(cmbGruposLocal.SelectedIndex - 3)
         f.ShowDialog()
     End Sub
     Private Sub cmbGruposGmail_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs) Handles cmbGruposGmail.DrawItem

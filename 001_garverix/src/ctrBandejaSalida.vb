@@ -263,7 +263,7 @@ Public Class ctrBandejaSalida
             ' The image index is the message type plus 2, which matches the order of
             ' ImageList1.Images.Add in Load. Type 1 maps to texto at 3 and type 6 to wap at 8.
             ' Modificar subtracts 2 to get the type back.
-            LI = UsrListView1.Items.Add(row!fecha, row!idTipoMensaje + 2)
+            LI = UsrListView1.Items.Add(CStr(row!fecha), row!idTipoMensaje + 2)
             LI.Tag = row!idBandejaSalida
 
             Try

@@ -314,7 +314,7 @@ Public Class ctrSMSRecibidos
                         item.UseItemStyleForSubItems = True
                         ' Bold on the first cell means unread. MouseDown reads Item.Font.Bold to
                         ' decide which way to toggle.
-                        item.SubItems(0).Font = New Font(item.Font, FontStyle.Bold)
+                        item.Font = New Font(item.Font, FontStyle.Bold)
 
 
                         item.SubItems.Add("*").Tag = "melbeto-noleido"
@@ -338,7 +338,7 @@ Public Class ctrSMSRecibidos
 
                         item.SubItems.Add(drc.Item("Nombre"))
 
-                        item.SubItems(0).Font = New Font(item.Font, FontStyle.Bold)
+                        item.Font = New Font(item.Font, FontStyle.Bold)
 
 
                         item.SubItems.Add("*").Tag = "melbeto-noleido"
@@ -449,7 +449,7 @@ Public Class ctrSMSRecibidos
                         Else
                             item = ListView1.Items.Add(dr.Item(0) & " (" & dr.Item(4) & ")")
                             item.ImageIndex = 3
-                            item.SubItems(0).Font = New Font(item.Font, FontStyle.Bold)
+                            item.Font = New Font(item.Font, FontStyle.Bold)
                         End If
 
                     Else
@@ -462,7 +462,7 @@ Public Class ctrSMSRecibidos
 
                             item = ListView1.Items.Add(contacto.DR("Nombre") & " (" & dr.Item(4) & ")")
                             item.ImageIndex = 3
-                            item.SubItems(0).Font = New Font(item.Font, FontStyle.Bold)
+                            item.Font = New Font(item.Font, FontStyle.Bold)
 
                         End If
                     End If
@@ -607,7 +607,7 @@ Public Class ctrSMSRecibidos
             If i > -1 Then
                 With ListView1.Items(i)
                     .ImageIndex = 3
-                    .SubItems(0).Font = New Font(.Font, FontStyle.Regular)
+                    .Font = New Font(.Font, FontStyle.Regular)
 
                     ' The counter changes only on a real state change, so a repeated notification
                     ' does not count twice.
@@ -632,7 +632,7 @@ Public Class ctrSMSRecibidos
             If i > -1 Then
                 With ListView1.Items(i)
                     .ImageIndex = 3
-                    .SubItems(0).Font = New Font(.Font, FontStyle.Bold)
+                    .Font = New Font(.Font, FontStyle.Bold)
 
                     If .SubItems(2).Tag = "melbeto-leido" Then
                         NumMensajesSinLeer = NumMensajesSinLeer + 1
@@ -779,7 +779,7 @@ Public Class ctrSMSRecibidos
 
 
                 ' The text is drawn 18 px from the left to leave room for this 16 px icon.
-                e.Graphics.DrawImage(ListView1.SmallImageList.Images(e.Item.ImageIndex), e.Bounds.Left, e.Bounds.Top, 16, 16)
+                e.Graphics.DrawImage(ListView1.SmallImageList.Images(Math.Min(e.Item.ImageIndex, ListView1.SmallImageList.Images.Count - 1)), e.Bounds.Left, e.Bounds.Top, 16, 16)
 
             Else
 
@@ -851,8 +851,9 @@ Public Class ctrSMSRecibidos
                         New StringFormat(StringFormatFlags.LineLimit Or StringFormatFlags.DisplayFormatControl))
                 End Select
 
+                ' Items use ImageIndex 3 of a 3-image list; .NET reads that back as the last image, Mono does not.
                 If (ListView1.SmallImageList IsNot Nothing) Then
-                    e.Graphics.DrawImage(ListView1.SmallImageList.Images(e.Item.ImageIndex), e.Bounds.Left, e.Bounds.Top, 16, 16)
+                    e.Graphics.DrawImage(ListView1.SmallImageList.Images(Math.Min(e.Item.ImageIndex, ListView1.SmallImageList.Images.Count - 1)), e.Bounds.Left, e.Bounds.Top, 16, 16)
                 End If
 
             Else

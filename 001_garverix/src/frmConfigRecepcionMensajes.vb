@@ -239,7 +239,7 @@ Public Class frmConfigRecepcionMensajes
                     If Me.imap.GetNuevosCorreos Then
                         If Me.imap.MailBox.Exist > 0 Then
                             If MsgBox("Conexión al servidor correcta." & vbNewLine & "Hemos detectado " & Me.imap.MailBox.Exist & " mensajes en el servidor." & vbNewLine & vbNewLine & "¿Desea recuperar estos mensajes?", MsgBoxStyle.Information + MsgBoxStyle.YesNo) <> MsgBoxResult.Yes Then
-                                cuentaSel.DR("UID") = U_id_server
+                                cuentaSel.DR("UID") = U_id_server - 1 ' the column holds the last UID taken, not the next one
                             End If
                         Else
                             MsgBox("Conexión al servidor correcta.", MsgBoxStyle.Information)

@@ -180,6 +180,7 @@ Public Class frmContactoEdit
             ' For a new contact, the inserted id is kept so later group changes in this dialog
             ' apply to the stored row.
             If _IdContacto = 0 Then _IdContacto = CType(contacto.DR.Table.DataSet, dataset2).DB.LastInsertId
+            For Each li As ListViewItem In UsrListView1.Items : contacto.addLista(CLng(li.Tag)) : Next
 
             RaiseEvent ChangeContacto()
             Eventos.evento.newLog(Eventos.clsEvent.eModoEvent.CambioContactos, "")

@@ -23,7 +23,7 @@ Partial Public Class frmImportContact
 
         Me.Cursor = Cursors.WaitCursor
         'eliminar los que no nos sirven
-        For Each li As ListViewItem In UsrListView1.Items
+        For Each li As ListViewItem In New ArrayList(UsrListView1.Items)
             If li.ImageIndex = 1 Then
                 li.Remove()
             ElseIf li.ImageIndex = 6 Then

@@ -213,7 +213,7 @@ Partial Public Class frmImportContactNEW
         Dim EquivalenciasID As New Collections.Hashtable
 
         ' Invalid rows are dropped here so they are never written to the database.
-        For Each miRegistro In UsrListView2.Items
+        For Each miRegistro In New ArrayList(UsrListView2.Items)
             If miRegistro.ImageIndex = 1 Then
                 miRegistro.Remove()
             End If

@@ -151,7 +151,7 @@ Partial Public Class frmListas
         AddHandler FrmLi.ChangeLista, AddressOf Change_lista
         FrmLi.ShowDialog(Me)
     End Sub
-    Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click
+    Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click, MenuNewLista.Click
         AddLista()
     End Sub
 
@@ -159,7 +159,7 @@ Partial Public Class frmListas
         DeleteListas()
     End Sub
 
-    Private Sub btnEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEdit.Click
+    Private Sub btnEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEdit.Click, MenuEditarContact.Click
         editarLista()
     End Sub
 

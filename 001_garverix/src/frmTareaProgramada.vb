@@ -53,7 +53,7 @@ Public Class frmTareaProgramada
                     ' If any column is missing or fails to convert, the remaining schedule fields
                     ' silently keep their current values.
                     Try
-                        .Hora = tarea.DR("hora")
+                        .Hora = Format(tarea.DR("hora"), "HH:mm")
                         .Periodicidad = tarea.DR("periodicidad")
                         .p_Fecha_Ini = tarea.DR("FechaIni")
                         .p_Fecha_Fin = tarea.DR("FechaFin")

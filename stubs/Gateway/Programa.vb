@@ -1,5 +1,6 @@
 ' Stand-in for the SMS gateway platform (hosts.md section 1): an HTTP server on 127.0.0.1 that
-' answers every request the program and the dcXMLSend stand-in make, from the store in Estado.
+' answers the requests of hosts.md 1.2 (not E6/E7 of the unjoined SMS Premium inbox, nor the web
+' registration E10) and the dcXMLSend stand-in's reports, from the store in Estado.
 ' Usage: Gateway.exe [--puerto N] [--datos FICHERO] [NOMBRE ...]
 '   port also from GATEWAY_PORT (default 8080); data file default ~/.local/share/Melbeto/gateway/gateway.xml;
 '   each NOMBRE (a literal host name of the code, mapped to 127.0.0.1) is answered too.

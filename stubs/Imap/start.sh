@@ -3,7 +3,7 @@
 # 127.0.0.1:993 with SSL, for getsms.example (mapped to 127.0.0.1 in /etc/hosts), with a local CA
 # that Mono trusts, one passwd-file user equal to the gateway stand-in's demo account
 # (stubs/Gateway/Estado.vb) and its Maildir. Run as root. Dovecot runs with its own config file.
-#   start.sh                                        configure and start (again) the server
+#   start.sh                                        configure and start the server (if not running)
 #   start.sh sms <from-number> <text> [<virtual>]   drop one received SMS into the mailbox
 # A received SMS is a mail: Subject = the text, From = <number>@getsms.example, To display name =
 # the virtual number. Env: IMAP_DATA (state folder, default /var/lib/melbeto-imap).
@@ -90,9 +90,10 @@ service imap-login {
 }
 EOF
 
-if [ -f "$STATE/run/master.pid" ] && kill -0 "$(cat "$STATE/run/master.pid")" 2>/dev/null; then
-  dovecot -c "$STATE/dovecot.conf" reload
-else
+# A dovecot started by the package with its system config would hold port 993.
+[ -f /run/dovecot/master.pid ] && dovecot -c /etc/dovecot/dovecot.conf stop 2>/dev/null || true
+# Started once; a running one keeps its sessions (a reload would drop them).
+if ! { [ -f "$STATE/run/master.pid" ] && kill -0 "$(cat "$STATE/run/master.pid")" 2>/dev/null; }; then
   dovecot -c "$STATE/dovecot.conf"
 fi
 for i in $(seq 50); do

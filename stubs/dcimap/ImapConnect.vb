@@ -43,10 +43,18 @@ Namespace dcimap
         Private _cerrando As Boolean
         Private _contexto As SynchronizationContext
 
+        ''' <summary>For tests: "host:port" that every new connection goes to instead, in plain TCP.</summary>
+        Public Shared Desvio As String = ""
+
         Public Sub New(ByVal host As String, ByVal port As String, ByVal ssl As Boolean)
             _host = host
             _port = CInt(port)
             _ssl = ssl
+            If Desvio <> "" Then
+                _host = Desvio.Split(":"c)(0)
+                _port = CInt(Desvio.Split(":"c)(1))
+                _ssl = False
+            End If
         End Sub
 
         Public Property State() As ConnectionState

@@ -69,6 +69,9 @@ Public Class ServidorGateway
             End Try
         Next
         _destino = Puerto
+        ' clsHTTP's GET never closes its response, which keeps a connection of the pool busy; here
+        ' every redirected host shares the one 127.0.0.1 pool, whose default size is 2.
+        ServicePointManager.DefaultConnectionLimit = 50
         For Each prefijo In {"https://platform.example/", "https://www.smsplatform.example/", "https://www.sms-gateway.example/", "http://dms.example/"}
             WebRequest.RegisterPrefix(prefijo, New Desvio)
         Next
@@ -92,26 +95,19 @@ Public Class GatewayTests
     End Sub
 
     ''' <summary>
-    ''' A database created as start-up does, used as BBDD and BBDDEnvio; the registry value
-    ''' CONTROLENVIO that Send writes is put back afterwards.
+    ''' A new database (TestDb) for the program's connections; the registry value CONTROLENVIO
+    ''' that Send writes is put back afterwards.
     ''' </summary>
     Private Shared Sub ConBaseDatos(ByVal prueba As Action)
-        Dim f As String = Path.Combine(Path.GetTempPath(), "garverix-" & Guid.NewGuid().ToString("N") & ".mdb")
-        Dim anterior As clsBBDD = Conexiones.BBDD, anteriorEnvio As clsBBDD = Conexiones.BBDDEnvio
         Dim cfg As New clsConfig
         Dim control As String = cfg.read(clsConfig.TipoConfig.usuario, "CONTROLENVIO")
+        Dim f As String = TestDb.Nueva()
         Try
-            Dim db As New clsCreateMDB(f)
-            db.createEstructureCurrentVersion()
-            Conexiones.BBDD = New clsBBDD
-            Conexiones.BBDD.conectar(f)
-            Conexiones.BBDDEnvio = Conexiones.BBDD
             prueba()
         Finally
-            cfg.write(clsConfig.TipoConfig.usuario, "CONTROLENVIO", control)
+            cfg.write(clsConfig.TipoConfig.usuario, "CONTROLENVIO", If(control, ""))
             Conexiones.BBDD.Cerrar()
-            Conexiones.BBDD = anterior
-            Conexiones.BBDDEnvio = anteriorEnvio
+            Conexiones.BBDDEnvio.Cerrar()
             File.Delete(f)
         End Try
     End Sub
