@@ -46,9 +46,8 @@ Public Class frmCuentas
 
         For Each c In cs
 
-            ' Only rows with a non-null canal equal to 0 are listed; all other rows are skipped.
-            If (Not c.DR("canal") Is DBNull.Value) Then
-                If c.DR("canal") = 0 Then
+            ' Only gateway rows (canal 0, or null as the wizard and web registration store it) are listed.
+            If c.Canal = 0 Then
                     nombre = c.DR("NombreDeCuenta")
                     ' Image 4 is the user icon.
                     it = Me.UsrListView1.Items.Add(nombre, 4)
@@ -64,7 +63,6 @@ Public Class frmCuentas
                     ' reads, and 2 is saldo, which the balance refresh writes.
                     it.SubItems.Add(c.DR("usuario"))
                     it.SubItems.Add(c.DR("saldo"))
-                End If
             End If
 
         Next

@@ -595,7 +595,7 @@ Public Class frmImportMensajesManual
         Dim BBDD As clsBBDD
 
 
-        For Each lt In UsrListView1.Items
+        For Each lt In New ArrayList(UsrListView1.Items)
             If lt.ImageIndex = 1 Then lt.Remove()
         Next
 

@@ -43,7 +43,7 @@ Namespace Gateway
         ''' The platform's own demo account, the published version and the ads of a new store.
         ''' </summary>
         Private Sub Inicial()
-            Datos.Tables("Cuenta").Rows.Add("demo", "demo2468", 100, 10, "0034600111222", 1001, "demo@melbeto.example", "0", "1", "1")
+            Datos.Tables("Cuenta").Rows.Add("demo", "demo2468", 100, 10, "0034600111222", 1001, "demo@melbeto.test", "0", "1", "1")
             Datos.Tables("Remitente").Rows.Add("demo", "DemoSMS", "1", "0")
             Datos.Tables("Remitente").Rows.Add("demo", "MelbetoSMS", "0", "1")
             Datos.Tables("Ajuste").Rows.Add("Version", "4.1.6")
