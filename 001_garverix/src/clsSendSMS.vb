@@ -612,7 +612,7 @@ Public Class clsSendSMS
                     Next
 
                     'buscamos que archivo es el que hay que enviar
-                    Dim contenido_mensaje_temporal() As String = mensaje.mensaje.Split("|")(1).Split("\")
+                    Dim contenido_mensaje_temporal() As String = mensaje.mensaje.Split("|")(1).Split("\"c, "/"c)
                     Dim nombre_archivo As String = contenido_mensaje_temporal(contenido_mensaje_temporal.Length - 1)
                     If nombre_archivo.Length > 14 Then
                         Dim extension As String = nombre_archivo.Split(".")(nombre_archivo.Split(".").Length - 1)

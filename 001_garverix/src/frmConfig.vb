@@ -78,7 +78,7 @@ Public Class frmConfig
         Catch : End Try
 
         chkRunStart.Checked = (run = Application.ExecutablePath.ToLower)
-        rg.Close()
+        If rg IsNot Nothing Then rg.Close()
 
         'Obtenemos la contraseña de acceso a opciones de configuración
         Dim bbdd As clsBBDD = Conexiones.BBDD

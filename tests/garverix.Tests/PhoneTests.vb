@@ -85,10 +85,10 @@ Public Class TelefonoFalso
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        _telefono.Kill()
-        _telefono.WaitForExit()
-        _socat.Kill()
-        _socat.WaitForExit()
+        For Each p In {_telefono, _socat}
+            If Not p.HasExited Then p.Kill()
+            p.WaitForExit()
+        Next
         Directory.Delete(Carpeta, True)
     End Sub
 End Class
@@ -105,16 +105,26 @@ Public Class PhoneTests
     Private Const PERFIL As String = "Telefono de pruebas"
     Private ReadOnly CarpetaPerfiles As String = Path.Combine(Application.StartupPath, "perfilesmoviles")
     Private ReadOnly _carpetaCreada As Boolean
+    Private ReadOnly _config As New clsConfig
+    Private ReadOnly _claves As String() = {"movil", "movilpuerto", "movilperfil"}
+    Private ReadOnly _valores As String()
 
     Public Sub New(ByVal t As TelefonoFalso)
         tel = t
         TestDb.Nueva()
         _carpetaCreada = Not Directory.Exists(CarpetaPerfiles)
         Directory.CreateDirectory(CarpetaPerfiles)
+        _valores = _claves.Select(Function(k) _config.read(clsConfig.TipoConfig.usuario, k)).ToArray()
     End Sub
 
-    ''' <summary>The program keeps profiles next to the running exe, so the test's one is removed.</summary>
+    ''' <summary>
+    ''' The program keeps profiles next to the running exe, so the test's one is removed; the
+    ''' user settings a connection writes get their old values back.
+    ''' </summary>
     Public Sub Dispose() Implements IDisposable.Dispose
+        For i = 0 To _claves.Length - 1
+            _config.write(clsConfig.TipoConfig.usuario, _claves(i), If(_valores(i), ""))
+        Next
         Dim p As New clsPerfilesMoviles(PERFIL)
         If p.ExistePerfil() Then p.borrarPerfil()
         If _carpetaCreada Then Directory.Delete(CarpetaPerfiles)
@@ -135,7 +145,7 @@ Public Class PhoneTests
             CType(Control(editor, "ListView1"), ListView).Items.Add(tel.Puerto, 2).Checked = True
             Assert.True(editor.GetType().GetMethod("SalvarPerfil", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(editor, Nothing))
         End Using
-        Dim h As IntPtr = frm.Handle
+        Dim h As IntPtr = frm.Handle ' the class answers through Invoke, which needs the handle
         Dim at As New AT_MOBILE_CLASS(frm)
         Assert.True(at.loadPerfil(PERFIL))
         Dim abierto As Boolean? = Nothing
@@ -212,6 +222,12 @@ Public Class PhoneTests
                 Assert.Equal(filas(0)("IdMensajeMovil") & "|" & filas(0)("de") & "|Hola {amigo}, ¿quedamos a las 5?", llegado)
                 Assert.Contains("611222333", CStr(filas(0)("de")))
                 Assert.Equal("Hola {amigo}, ¿quedamos a las 5?", filas(0)("mensaje"))
+
+                ' and the inbox view lists it from the SIM, with a date the program can store
+                Dim lista As New List(Of String)
+                AddHandler at.NuevoMensajeRecibidoPeticion, Sub(id, de, texto, fecha) lista.Add(texto & "|" & IsDate(fecha))
+                Assert.True(at.comandoLeerMensajes("SM"))
+                Assert.Contains("Hola {amigo}, ¿quedamos a las 5?|True", lista)
             Finally
                 at.close()
             End Try
