@@ -856,8 +856,9 @@ Public Class frmBlueToothPerfil
         ' boxes changed after Load. Other fields can change without forcing a save here.
         If _GrabarAntesDeProbarPuerto Then
             ' rs232.loadPerfil below reads the profile by this name from storage, not from the
-            ' form, so unsaved edits would not be tested. After this assignment, validacion and
-            ' the event below take the existing-profile branch.
+            ' form, so unsaved edits would not be tested. After this assignment, validacion takes
+            ' the existing-profile branch; a profile first saved here is still announced as new.
+            Dim nuevo As Boolean = _NombrePerfil.Trim = ""
             _NombrePerfil = txtNombre.Text
             ' Only Yes continues; No and Cancel both abort the test.
             If MsgBox("Para probar la conexión, debe guardar los datos del perfil." & vbCrLf & "¿Desea almacenar los cambios?", MsgBoxStyle.Exclamation Or MsgBoxStyle.YesNoCancel, ApplicationName) <> MsgBoxResult.Yes Then
@@ -865,7 +866,7 @@ Public Class frmBlueToothPerfil
             End If
             If validacion() Then
                 If SalvarPerfil() Then
-                    If _NombrePerfil.Trim <> "" Then
+                    If Not nuevo Then
                         RaiseEvent modifyPerfil(txtNombre.Text, txtDescripcion.Text, IIf(ListView1.CheckedItems.Count = 0, "", ListView1.CheckedItems(0).Text))
                     Else
                         RaiseEvent newPerfil(txtNombre.Text, txtDescripcion.Text, IIf(ListView1.CheckedItems.Count = 0, "", ListView1.CheckedItems(0).Text))

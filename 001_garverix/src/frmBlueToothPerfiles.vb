@@ -56,7 +56,7 @@ Public Class frmBlueToothPerfiles
         For Each perfilfile As String In IO.Directory.GetFiles(perfilpath)
             ' This keeps only the text after the last backslash, so "C:\app\perfilesmoviles\Casa"
             ' becomes "Casa". The file name is the profile name.
-            perfilfile = perfilfile.Split("\")(perfilfile.Split("\").Length - 1)
+            perfilfile = IO.Path.GetFileName(perfilfile)
 
             With UsrListView1.Items.Add(perfilfile)
                 ' The active profile is compared without regard to case and is shown in bold.

@@ -125,7 +125,7 @@ Public Class frmExportarContactos
                 Label1.Text = "Realizando Exportación Melbeto SMS Web"
                 ' After a successful call, ResultadoLista.ERR of -1 means the publication failed.
                 ' Any other nonzero value is the count of contacts that had errors.
-                If s.PublicarContactos(0, Contactos, "", "") Then
+                If s.PublicarContactos(FE.cmbTipoExportacion.SelectedIndex, Contactos, IIf(FE.RadioButton5.Checked, FE.TextBox1.Text.Trim, ""), IIf(FE.RadioButton6.Checked, FE.ComboBox1.Text, "")) Then
                     Label1.Text = "Exportación Finalizada."
                     btnAceptar.Text = "Cerrar"
                     btnAceptar.Tag = "a"

@@ -394,6 +394,8 @@ Partial Public Class frmMainNew
         Me.SplitContainer4.Panel1Collapsed = True
         Me.SplitContainer0.Panel1Collapsed = True
         Me.SplitContainer5.Panel2Collapsed = True
+        ' Mono does not reopen the other panel when one is collapsed (.NET does).
+        Me.SplitContainer5.Panel1Collapsed = False : Me.SplitContainer4.Panel2Collapsed = False : Me.SplitContainer0.Panel2Collapsed = False
         Me.ToolStripButton6.Checked = False
         Me.ToolStripButton4.Checked = True
         Me.ToolStripButton7.Checked = False

@@ -49,6 +49,16 @@ Public Class frmPerfilesBase
         _DATA = texto.Replace(vbCrLf, vbLf).Replace(vbCr, vbLf).Replace(vbLf, vbCrLf)
     End Sub
 
+    ''' <summary>
+    ''' The caller reads TreeView1.SelectedNode after ShowDialog. Mono's TreeView forgets its
+    ''' selection when the closed dialog's handle is destroyed, so it is set again afterwards.
+    ''' </summary>
+    Protected Overrides Sub DestroyHandle()
+        Dim nodo As TreeNode = TreeView1.SelectedNode
+        MyBase.DestroyHandle()
+        TreeView1.SelectedNode = nodo
+    End Sub
+
     Private Sub TreeView1_AfterSelect(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles TreeView1.AfterSelect
         btnAceptar.Enabled = Not e.Node.Tag Is Nothing
     End Sub

@@ -49,7 +49,7 @@ Public Class ServidorGateway
 
     Public Sub New()
         Directory.CreateDirectory(Carpeta)
-        For Each alta In {"prueba clave1 50", "pobre clave2 1", "informe clave3 10", "listas clave4 0", "multimedia clave5 0", "rota clave6 5"}
+        For Each alta In {"prueba clave1 50", "pobre clave2 1", "informe clave3 10", "listas clave4 0", "multimedia clave5 0", "rota clave6 5", "enlace clave7 1"}
             Dim p = Lanzar("--alta " & alta)
             p.WaitForExit()
             Assert.Equal(0, p.ExitCode)
@@ -288,6 +288,21 @@ Public Class GatewayTests
         Assert.Equal("Entregado", m.Mensajes(0).EstadoDescripcion)
         x.Clave = "mala"
         Assert.False(x.ReportEnvio(f).Autentificado)
+    End Sub
+
+    ''' <summary>The multimedia link names the file alone, also for a Linux path.</summary>
+    <Fact>
+    Public Sub Multimedia_EnlaceConRutaLinux()
+        ConBaseDatos(
+            Sub()
+                Dim c = NuevaCuenta("enlace", "clave7", srv.Host)
+                Encolar(c, "600000005", "c0de12|/home/u/foto.jpg|Mi foto", 2)
+                EnviarBandeja(c)
+            End Sub)
+        Dim x As New dcXMLSend.XMLSendClass With {.Usuario = "enlace", .Clave = "clave7", .CodCli = "0"}
+        Dim f As New dcXMLSend.ReportFiltro With {.PeriodoFecha = dcXMLSend.ePeriodo.Todos, .MaxNumeroResultados = 15, .nDesde = 1}
+        f.IdReport = CLng(x.ReportEnvio(f).Envios(0).IdReport)
+        Assert.Matches("/d/c0de12/[^/]+/foto\.jpg:wp:Mi foto$", x.ReportMensajes(f).Mensajes(0).TextoMensaje)
     End Sub
 
     <Fact>
