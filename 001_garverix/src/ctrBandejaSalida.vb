@@ -179,6 +179,8 @@ Public Class ctrBandejaSalida
         End Select
     End Sub
     Public Sub loadBandeja(Optional ByVal bbdd As clsBBDD = Nothing)
+        ' The send thread reloads too; Mono's ListView breaks when two threads fill it at once.
+        If Me.InvokeRequired Then Me.Invoke(New Action(Of clsBBDD)(AddressOf loadBandeja), bbdd) : Return
         If bbdd Is Nothing Then
             bbdd = Conexiones.BBDD
         End If
@@ -1180,7 +1182,7 @@ Public Class ctrBandejaSalida
                 End If
                 If MsgBox(aa & "¿Desea Borrar los mensajes de la bandeja de salida?", _
                    MsgBoxStyle.YesNo, ApplicationName) = MsgBoxResult.Yes Then
-                    For Each lt As ListViewItem In Me.UsrListView1.Items
+                    For Each lt As ListViewItem In New ArrayList(Me.UsrListView1.Items)
                         ' Each row is deleted through MensajeBandejaSalida and is removed from the
                         ' list only if that delete succeeds.
                         Dim msm As New BandejaSalida.MensajeBandejaSalida(CLng(lt.Tag))

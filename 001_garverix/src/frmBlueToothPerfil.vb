@@ -52,14 +52,15 @@ Public Class frmBlueToothPerfil
     ''' <summary>
     ''' Fills the fields from an existing profile to use as a template for a new one. _NombrePerfil
     ''' is cleared afterwards, so Accept checks the name for duplicates and raises newPerfil.
-    ''' LeerDatos also sets _puerto and _IdCuenta from the source, so SalvarPerfil reuses that
-    ''' Cuenta id instead of creating a new row.
+    ''' LeerDatos also sets _puerto and _IdCuenta from the source; _IdCuenta is cleared so the copy
+    ''' gets a Cuenta row of its own (deleting a profile deletes its row).
     ''' </summary>
     Public WriteOnly Property NombrePerfilCopy() As String
         Set(ByVal value As String)
             _NombrePerfil = value
             LeerDatos()
             _NombrePerfil = ""
+            _IdCuenta = 0
         End Set
     End Property
     ''' <summary>

@@ -40,7 +40,7 @@ Public Class frmBlueToothPerfiles
 
         UsrListView1.Items.Clear()
         Dim client As New Conexiones.clsConfig
-        Dim perfilActivo As String = client.read(clsConfig.TipoConfig.usuario, "movilperfil")
+        Dim perfilActivo As String = client.read(clsConfig.TipoConfig.usuario, "movilperfil") & "" ' Nothing when no main profile was ever set
         Dim perfilpath As String
         With New clsPrerequisitos
             perfilpath = .PathProgram & "perfilesmoviles"

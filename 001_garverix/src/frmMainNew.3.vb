@@ -420,6 +420,7 @@ Partial Public Class frmMainNew
         Me.ToolStripButton7.Image = My.Resources.mobilebandeja
         Me.SplitContainer4.Panel2Collapsed = True
         Me.SplitContainer5.Panel2Collapsed = True
+        Me.SplitContainer5.Panel1Collapsed = False : Me.SplitContainer4.Panel1Collapsed = False ' Mono: see ToolStripButton4_Click
         Me.ToolStripButton4.Checked = False
         Me.ToolStripButton6.Checked = False
         Me.ToolStripButton7.Checked = True

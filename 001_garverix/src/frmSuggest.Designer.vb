@@ -24,7 +24,7 @@ Partial Class frmSuggest
         Me.btnBefore = New System.Windows.Forms.Button
         Me.btnNext = New System.Windows.Forms.Button
         Me.CheckBox1 = New System.Windows.Forms.CheckBox
-        Me.WebBrowser1 = New System.Windows.Forms.WebBrowser
+        Me.WebBrowser1 = New AxSHDocVw.AxWebBrowser
         Me.Label1 = New System.Windows.Forms.Label
         Me.Panel1.SuspendLayout()
         Me.SuspendLayout()
@@ -75,12 +75,9 @@ Partial Class frmSuggest
         'WebBrowser1
         '
         Me.WebBrowser1.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.WebBrowser1.IsWebBrowserContextMenuEnabled = False
         Me.WebBrowser1.Location = New System.Drawing.Point(0, 29)
         Me.WebBrowser1.MinimumSize = New System.Drawing.Size(20, 20)
         Me.WebBrowser1.Name = "WebBrowser1"
-        Me.WebBrowser1.ScriptErrorsSuppressed = True
-        Me.WebBrowser1.ScrollBarsEnabled = False
         Me.WebBrowser1.Size = New System.Drawing.Size(492, 265)
         Me.WebBrowser1.TabIndex = 1
         '
@@ -119,7 +116,7 @@ Partial Class frmSuggest
 
     End Sub
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
-    Friend WithEvents WebBrowser1 As System.Windows.Forms.WebBrowser
+    Friend WithEvents WebBrowser1 As AxSHDocVw.AxWebBrowser
     Friend WithEvents CheckBox1 As System.Windows.Forms.CheckBox
     Friend WithEvents btnBefore As System.Windows.Forms.Button
     Friend WithEvents btnNext As System.Windows.Forms.Button

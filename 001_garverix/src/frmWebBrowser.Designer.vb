@@ -16,7 +16,7 @@ Partial Class frmWebBrowser
 
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.WebBrowser1 = New System.Windows.Forms.WebBrowser
+        Me.WebBrowser1 = New AxSHDocVw.AxWebBrowser
         Me.SuspendLayout()
         '
         'WebBrowser1
@@ -39,5 +39,5 @@ Partial Class frmWebBrowser
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents WebBrowser1 As System.Windows.Forms.WebBrowser
+    Friend WithEvents WebBrowser1 As AxSHDocVw.AxWebBrowser
 End Class

@@ -153,7 +153,9 @@ Namespace PuertoSerie
                         SyncLock _recibido
                             _recibido.Append(caracteres, 0, cuantos)
                         End SyncLock
-                        RaiseEvent DataReceived(Me, Argumentos(GetType(SerialDataReceivedEventArgs), SerialData.Chars))
+                        ' On a pool thread, as .NET does: a handler still busy with one chunk (the program waits
+                        ' for a reply inside its handler) must not keep the next chunk from being raised.
+                        ThreadPool.QueueUserWorkItem(Sub(o) RaiseEvent DataReceived(Me, Argumentos(GetType(SerialDataReceivedEventArgs), SerialData.Chars)))
                     End If
                 Loop
             Finally

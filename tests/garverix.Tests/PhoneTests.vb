@@ -282,4 +282,53 @@ Public Class PhoneTests
             End Try
         End Using
     End Sub
+
+    <Fact>
+    Public Sub MensajeRecibido_SinAgotarEsperas()
+        ' The class reads a notified message from inside its data handler; the port keeps raising
+        ' DataReceived meanwhile (as .NET does), or each reply only comes after a 1-2 s wait runs out.
+        Using frm As New Form
+            Dim at = Conectar(frm)
+            Try
+                Dim llegado As Boolean = False
+                AddHandler at.NuevoMensajeRecibido, Sub(id, de, texto) llegado = True
+                tel.Orden("receive", "611222333", "Rápido")
+                Dim reloj = Stopwatch.StartNew()
+                Assert.True(TelefonoFalso.Esperar(Function() llegado, 20))
+                Assert.InRange(reloj.Elapsed.TotalSeconds, 0, 2)
+            Finally
+                at.close()
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PerfilCopiado_SeListaYTieneSuCuenta()
+        ' The profile list shows file names (not Linux paths); a copy gets a Cuenta row of its own,
+        ' so deleting one profile does not take the other's account.
+        Dim copia As String = PERFIL & " 2"
+        Try
+            For Each nombre In {PERFIL, copia}
+                Using editor As New frmBlueToothPerfil
+                    If nombre = copia Then editor.NombrePerfilCopy = PERFIL
+                    CType(Control(editor, "txtNombre"), TextBox).Text = nombre
+                    CType(Control(editor, "ListView1"), ListView).Items.Add(tel.Puerto, 2).Checked = True
+                    Assert.True(editor.GetType().GetMethod("SalvarPerfil", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(editor, Nothing))
+                End Using
+            Next
+            Dim a As New clsPerfilesMoviles(PERFIL), b As New clsPerfilesMoviles(copia)
+            Assert.True(a.loadPerfil() AndAlso b.loadPerfil())
+            Assert.NotEqual(a.Datos("cuenta"), b.Datos("cuenta"))
+            _config.write(clsConfig.TipoConfig.usuario, "movilperfil", PERFIL)
+            Using lista As New frmBlueToothPerfiles
+                lista.GetType().GetMethod("loadPerfiles", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(lista, Nothing)
+                Dim nombres = CType(Control(lista, "UsrListView1"), ListView).Items.Cast(Of ListViewItem).Select(Function(i) i.Text)
+                Assert.Contains(PERFIL, nombres)
+                Assert.Contains(copia, nombres)
+            End Using
+        Finally
+            Dim b As New clsPerfilesMoviles(copia)
+            If b.ExistePerfil() Then b.borrarPerfil()
+        End Try
+    End Sub
 End Class

@@ -20,6 +20,7 @@ Module SecurityD
             ' The result is read from the shared flag once the modal dialog closes, so whatever
             ' the dialog sets decides it.
             passForm.ShowDialog()
+            passForm.Dispose()
 
             Return security.AccesoPermitido
         Else

@@ -195,7 +195,7 @@ A:
               ' DateAdd keeps the day where the month has it and otherwise uses the month's last
               ' day.
               If TP.DR("mensualdiames") > uTareaHasta.Day Then
-                uTareaHasta = CDate(TP.DR("mensualdiames") & "/" & Format(iFechaIni, "MM/yyyy") & Chr(32) & Format(TP.DR("hora"), "HH:mm"))
+                uTareaHasta = CDate(Math.Min(TP.DR("mensualdiames"), Date.DaysInMonth(Year(iFechaIni), Month(iFechaIni))) & "/" & Format(iFechaIni, "MM/yyyy") & Chr(32) & Format(TP.DR("hora"), "HH:mm"))
                 vFechaProximaTarea = uTareaHasta
                 vHayTarea = uTareaHasta < TP.DR("fechafin")
               ElseIf TP.DR("mensualdiames") = uTareaHasta.Day Then
@@ -259,15 +259,15 @@ A:
           End If
           ' anualdia/anualmes are placed in iFechaIni's year. If that date is still ahead it is
           ' used. Otherwise the last branch takes the following year, counted from today.
-          If CDate(TP.DR("anualdia") & "/" & TP.DR("anualmes") & "/" & Format(iFechaIni, "yyyy") & Chr(32) & Format(TP.DR("hora"), "HH:mm")) > uTareaHasta Then
+          If CDate(Math.Min(TP.DR("anualdia"), Date.DaysInMonth(Year(iFechaIni), TP.DR("anualmes"))) & "/" & TP.DR("anualmes") & "/" & Format(iFechaIni, "yyyy") & Chr(32) & Format(TP.DR("hora"), "HH:mm")) > uTareaHasta Then
 
-            uTareaHasta = CDate(TP.DR("anualdia") & "/" & TP.DR("anualmes") & "/" & Format(iFechaIni, "yyyy") & Chr(32) & Format(TP.DR("hora"), "HH:mm"))
+            uTareaHasta = CDate(Math.Min(TP.DR("anualdia"), Date.DaysInMonth(Year(iFechaIni), TP.DR("anualmes"))) & "/" & TP.DR("anualmes") & "/" & Format(iFechaIni, "yyyy") & Chr(32) & Format(TP.DR("hora"), "HH:mm"))
             vFechaProximaTarea = uTareaHasta
             vHayTarea = uTareaHasta < TP.DR("fechafin")
-          ElseIf CDate(TP.DR("anualdia") & "/" & TP.DR("anualmes") & "/" & Format(iFechaIni, "yyyy") & Chr(32) & Format(TP.DR("hora"), "HH:mm")) = uTareaHasta Then
+          ElseIf CDate(Math.Min(TP.DR("anualdia"), Date.DaysInMonth(Year(iFechaIni), TP.DR("anualmes"))) & "/" & TP.DR("anualmes") & "/" & Format(iFechaIni, "yyyy") & Chr(32) & Format(TP.DR("hora"), "HH:mm")) = uTareaHasta Then
             If uTareaHasta < CDate(iFechaIni & chr(32) & format(TP.DR("hora"),"HH:mm")) Then
               'Se ha perdido la de hoy. Va al año siguiente
-              uTareaHasta = CDate(TP.DR("anualdia") & "/" & TP.DR("anualmes") & "/" & Format(iFechaIni, "yyyy") & Chr(32) & Format(TP.DR("hora"), "HH:mm"))
+              uTareaHasta = CDate(Math.Min(TP.DR("anualdia"), Date.DaysInMonth(Year(iFechaIni), TP.DR("anualmes"))) & "/" & TP.DR("anualmes") & "/" & Format(iFechaIni, "yyyy") & Chr(32) & Format(TP.DR("hora"), "HH:mm"))
               uTareaHasta = DateAdd("yyyy", 1, uTareaHasta)
               vFechaProximaTarea = uTareaHasta
               vHayTarea = uTareaHasta < TP.DR("fechafin")
@@ -276,7 +276,7 @@ A:
               vHayTarea = uTareaHasta < TP.DR("fechafin")
             End If
           Else
-            uTareaHasta = CDate(TP.DR("anualdia") & "/" & TP.DR("anualmes") & "/" & Format(DateAdd("n", -1, Now), "yyyy") & Chr(32) & Format(TP.DR("hora"), "HH:mm"))
+            uTareaHasta = CDate(Math.Min(TP.DR("anualdia"), Date.DaysInMonth(Year(DateAdd("n", -1, Now)), TP.DR("anualmes"))) & "/" & TP.DR("anualmes") & "/" & Format(DateAdd("n", -1, Now), "yyyy") & Chr(32) & Format(TP.DR("hora"), "HH:mm"))
             uTareaHasta = DateAdd("yyyy", 1, uTareaHasta)
             vFechaProximaTarea = uTareaHasta
             vHayTarea = (uTareaHasta < TP.DR("fechafin"))
