@@ -72,6 +72,41 @@ Namespace Gateway
             Return s.TrimEnd(vbCr, vbLf)
         End Function
 
+        ''' <summary>
+        ''' An account page of the program's frmWebBrowser, plain HTML from the store. The program
+        ''' sends no password there, so the page is the one of the user named.
+        ''' </summary>
+        Private Function Pagina(ByVal accion As String, ByVal usuario As String) As String
+            Dim cta As DataRow = E.Cuenta(usuario)
+            If cta Is Nothing Then Return "<html><body><p>Usuario no registrado</p></body></html>"
+            usuario = cta("usuario")
+            Dim titulo As String = "", cab() As String = {}, filas As New List(Of Object())
+            Select Case accion
+                Case "DMsaldo"
+                    titulo = "Saldo" : cab = {"Usuario", "Créditos"}
+                    filas.Add({usuario, cta("saldo")})
+                Case "DMdatos"
+                    titulo = "Datos de la cuenta" : cab = {"Usuario", "Móvil", "E-mail", "Remitentes"}
+                    filas.Add({usuario, cta("movil"), cta("emailnot"), String.Join(", ", Array.ConvertAll(E.Filas("Remitente", usuario), Function(f) f("remitente")))})
+                Case "DMlistas"
+                    titulo = "Listas WEB" : cab = {"Lista", "Contactos"}
+                    For Each f As DataRow In E.Filas("Lista", usuario)
+                        filas.Add({f("nombre"), E.Datos.Tables("Miembro").Select("ln = " & f("ln")).Length})
+                    Next
+                Case "DMmensajesenviados"
+                    ' There is no phone network here: an accepted message is delivered at once.
+                    titulo = "Mensajes enviados" : cab = {"Destino", "Texto", "Fecha", "Estado"}
+                    For Each f As DataRow In E.Datos.Tables("Mensaje").Select("usuario = '" & usuario.Replace("'", "''") & "'", "idsend DESC")
+                        filas.Add({f("destino"), f("texto"), Format(f("fechaenviado"), "dd/MM/yyyy HH:mm:ss"), If(IsDBNull(f("fechaentregado")), f("comentario"), "Entregado")})
+                    Next
+            End Select
+            Dim h As String = "<html><head><title>" & titulo & "</title></head><body id=""pagina""><h1>" & titulo & "</h1><table border=""1""><tr><th>" & String.Join("</th><th>", cab) & "</th></tr>"
+            For Each fila As Object() In filas
+                h &= "<tr><td>" & String.Join("</td><td>", Array.ConvertAll(fila, Function(v) WebUtility.HtmlEncode(v & ""))) & "</td></tr>"
+            Next
+            Return h & "</table></body></html>"
+        End Function
+
         Private Sub Atender(ByVal c As HttpListenerContext)
             Dim estado As Integer = 200, tipo As String = "text/xml; charset=ISO-8859-1"
             Dim resp As Byte() = {}
@@ -96,13 +131,19 @@ Namespace Gateway
                         tipo = "text/plain"
                         resp = Tramas.Latin1.GetBytes(Multimedia.Subir(Campos(consulta), c.Request.ContentType, cuerpo))
                     Case "/AP/admin.AdminTelapp"
-                        ' Only the activation reminder; registration is not offered here.
-                        tipo = "text/plain"
-                        If Campos(consulta).ContainsKey("action") AndAlso Campos(consulta)("action") = "DMregistrationrecordar" Then
-                            resp = Tramas.Latin1.GetBytes("OK")
-                        Else
-                            estado = 404
-                        End If
+                        ' The activation reminder and the account's pages of frmWebBrowser; registration is not offered here.
+                        Dim q As Dictionary(Of String, String) = Campos(consulta), accion As String = ""
+                        q.TryGetValue("action", accion)
+                        Select Case accion
+                            Case "DMregistrationrecordar"
+                                tipo = "text/plain"
+                                resp = Tramas.Latin1.GetBytes("OK")
+                            Case "DMsaldo", "DMdatos", "DMlistas", "DMmensajesenviados"
+                                tipo = "text/html; charset=ISO-8859-1"
+                                resp = Tramas.Latin1.GetBytes(Pagina(accion, Uri.UnescapeDataString(If(q.ContainsKey("username"), q("username"), ""))))
+                            Case Else
+                                estado = 404
+                        End Select
                     Case "/publi/publi.xml"
                         Dim p As New DataSet("publi"), t As DataTable = E.Datos.Tables("Anuncio").Copy()
                         t.TableName = "anuncio"

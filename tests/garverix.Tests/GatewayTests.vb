@@ -364,4 +364,20 @@ Public Class GatewayTests
         Assert.StartsWith("Envíe", CStr(ds.Tables(0).Rows(0)("html")))
         Assert.True(CInt(ds.Tables(0).Rows(0)("secondsExposition")) > 0)
     End Sub
+
+    ''' <summary>frmWebBrowser shows the account's balance page from the account's Host.</summary>
+    <Fact>
+    Public Sub WebBrowser_PaginaDeSaldo()
+        Dim t As New DataTable
+        For Each col In {"usuario", "Host", "NombreDeCuenta"}
+            t.Columns.Add(col)
+        Next
+        Using fm As New frmWebBrowser
+            Dim wb = CType(fm.Controls(0), AxSHDocVw.AxWebBrowser), listo As Boolean
+            AddHandler wb.DocumentComplete, Sub() listo = True
+            fm.cargar(New Cuenta(t.Rows.Add("demo", srv.Host, "Demo")), frmWebBrowser.SitiosMelbeto.saldo)
+            Assert.True(TelefonoFalso.Esperar(Function() listo, 30))
+            Assert.Contains("<td>demo</td><td>100</td>", CStr(wb.Document.getElementById("pagina").innerHTML))
+        End Using
+    End Sub
 End Class
