@@ -125,7 +125,7 @@ Public Class ctrViewCuenta
       Case Eventos.clsEvent.eModoEvent.CambioCuentaUsada
 
         If _idCuenta <> cta.DR("idcuenta") Then    'Solo se cambia la cuenta, si no es la misma
-          cmbCuentas.SelectedItem = cta
+          If cmbCuentas.Items.Contains(cta) Then cmbCuentas.SelectedItem = cta ' as on .NET: an account not (yet) in the list leaves the selection alone (Mono would clear it)
           _idCuenta = cta.DR("idcuenta")
           Dim clsSms As clsSendSMS
           clsSms = cta.sms()

@@ -487,7 +487,7 @@ Partial Public Class frmMainNew
             preq = Nothing
             '-reiniciamos programa
             Me.Close()
-            System.Windows.Forms.Application.DoEvents()
+            ' No Application.DoEvents() here: on Mono it takes the closed main form's quit message and Application.Run never returns.
             Call System.Diagnostics.Process.Start(System.Windows.Forms.Application.ExecutablePath) ' REIINIICA EL PROGRAMA
         End If
     End Sub
@@ -506,7 +506,7 @@ Partial Public Class frmMainNew
             preq = Nothing
             '-reiniciamos programa
             Me.Close()
-            System.Windows.Forms.Application.DoEvents()
+            ' No Application.DoEvents() here (see SalirToolStripMenuItem_Click).
             Call System.Diagnostics.Process.Start(System.Windows.Forms.Application.ExecutablePath) ' REIINIICA EL PROGRAMA
         End If
     End Sub
@@ -535,7 +535,7 @@ Partial Public Class frmMainNew
         Dim fr As New frmImportLastVersion
         If fr.ShowDialog = Windows.Forms.DialogResult.OK Then
             Me.Close()
-            System.Windows.Forms.Application.DoEvents()
+            ' No Application.DoEvents() here (see SalirToolStripMenuItem_Click).
             Call System.Diagnostics.Process.Start(System.Windows.Forms.Application.ExecutablePath) ' REIINIICA EL PROGRAMA
         End If
     End Sub

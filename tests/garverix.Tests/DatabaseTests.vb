@@ -1,3 +1,5 @@
+Imports System.Reflection
+Imports System.Windows.Forms
 Imports garverix
 Imports garverix.Header
 
@@ -148,6 +150,43 @@ Public Class DatabaseTests
         Assert.False(File.Exists(f & "_tmp"))
         Assert.Equal("Ana", Filas("select nombre from contactos")(0)(0))
         Assert.Equal(1, Filas("select * from configuracion where clave='fcompact'").Count)
+    End Sub
+
+    <Fact>
+    Public Sub ImportarVersionAnterior_ConUnaCuentaYaElegida()
+        ' A database of the previous version's schema, made through the stand-in.
+        Dim viejo = Path.Combine(Path.GetTempPath(), "garverix-old-" & Guid.NewGuid.ToString("N") & ".mdb")
+        Dim cat As New ADOX.Catalog
+        cat.Create("Data Source=" & viejo).Close()
+        Dim otra As New clsBBDD
+        For Each s In {"create table canales (usuario text(50), clave text(50), nombre text(50), remopc byte, remitente text(16), tini text(50), tfin text(50), movil text(20), principal bit)",
+                       "insert into canales values ('viejo','nowy<>@B','Cuenta vieja',0,'Viejo','','','600000009',True)",
+                       "create table abonados (codigo text(20), alias text(50))", "insert into abonados values ('600111111','Pepe')"}
+            Assert.NotNull(otra.consulta(viejo, s))
+        Next
+        otra.Cerrar()
+        Conexiones.BBDD.consulta("insert into cuentas (usuario,clave,nombredecuenta) values ('demo','" & New clsCrypt(clsCrypt.Providers.Rijndael).Encrypt("demo2468", "ENCRYPTION_KEY_PLACEHOLDER") & "','demo')")
+        Const B As BindingFlags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic
+        Using vista As New ctrViewCuenta, imp As New frmImportLastVersion
+            ' The account box of the main window, with the demo account chosen, follows the import.
+            vista.loadCuentas()
+            Dim evento = GetType(ctrViewCuenta).Assembly.GetType("garverix.Eventos").GetField("evento").GetValue(Nothing)
+            Dim ev = evento.GetType().GetEvent("EventCuentaEnvioCambio")
+            Dim h = [Delegate].CreateDelegate(ev.EventHandlerType, vista, "cuentaActivada")
+            ev.AddEventHandler(evento, h)
+            Try
+                imp.Show()
+                CType(imp.GetType().GetProperty("Button2", B).GetValue(imp, Nothing), Button).Tag = viejo
+                CType(imp.GetType().GetProperty("Button1", B).GetValue(imp, Nothing), Button).PerformClick()
+            Finally
+                ev.RemoveEventHandler(evento, h)
+                File.Delete(viejo)
+            End Try
+            Dim nueva = Filas("select * from cuentas where usuario='viejo'")
+            Assert.Equal(1, nueva.Count)
+            Assert.Equal(CLng(nueva(0)("idcuenta")), vista.idCuenta)
+        End Using
+        Assert.Equal("600111111", Filas("select * from contactos where nombre='Pepe'")(0)("movil"))
     End Sub
 
 End Class
