@@ -30,21 +30,8 @@ Public Class ServidorGateway
         End Function
     End Class
 
-    Private Shared Function Exe() As String
-        Dim d As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
-        While Not Directory.Exists(Path.Combine(d.FullName, "stubs", "Gateway", "bin"))
-            d = d.Parent
-        End While
-        Dim fs = New DirectoryInfo(Path.Combine(d.FullName, "stubs", "Gateway", "bin")).GetFiles("Gateway.exe", SearchOption.AllDirectories)
-        Array.Sort(fs, Function(a, b) b.LastWriteTime.CompareTo(a.LastWriteTime))
-        Return fs(0).FullName
-    End Function
-
-    Private Function Lanzar(ParamArray args As String()) As Process
-        Dim i As New ProcessStartInfo("mono", """" & Exe() & """ --datos """ & Path.Combine(Carpeta, "gateway.xml") & """ " & String.Join(" ", args))
-        i.UseShellExecute = False
-        i.RedirectStandardOutput = True
-        Return Process.Start(i)
+    Private Function Lanzar(ByVal args As String) As Process
+        Return StandIn.Lanzar("Gateway", "--datos """ & Path.Combine(Carpeta, "gateway.xml") & """ " & args)
     End Function
 
     Public Sub New()

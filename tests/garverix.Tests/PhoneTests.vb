@@ -16,23 +16,6 @@ Public Class TelefonoFalso
     Private ReadOnly _telefono As Process
     Private ReadOnly _lineas As New List(Of String)
 
-    Private Shared Function Exe() As String
-        Dim d As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
-        While Not Directory.Exists(Path.Combine(d.FullName, "stubs", "Phone", "bin"))
-            d = d.Parent
-        End While
-        Dim fs = New DirectoryInfo(Path.Combine(d.FullName, "stubs", "Phone", "bin")).GetFiles("Phone.exe", SearchOption.AllDirectories)
-        Array.Sort(fs, Function(a, b) b.LastWriteTime.CompareTo(a.LastWriteTime))
-        Return fs(0).FullName
-    End Function
-
-    Private Function Lanzar(ByVal args As String) As Process
-        Dim i As New ProcessStartInfo("mono", """" & Exe() & """ " & args)
-        i.UseShellExecute = False
-        i.RedirectStandardOutput = True
-        Return Process.Start(i)
-    End Function
-
     Public Sub New()
         Directory.CreateDirectory(Carpeta)
         File.WriteAllLines(Path.Combine(Carpeta, "estado.txt"), {"fabricante" & vbTab & "FakePhone", "agenda" & vbTab & "SM" & vbTab & "7" & vbTab & "600111222" & vbTab & "129" & vbTab & "Juan Perez"})
@@ -44,7 +27,7 @@ Public Class TelefonoFalso
             If File.Exists(modem) AndAlso File.Exists(Puerto) Then Exit For
             Thread.Sleep(50)
         Next
-        _telefono = Lanzar("""" & modem & """ """ & Carpeta & """")
+        _telefono = StandIn.Lanzar("Phone", """" & modem & """ """ & Carpeta & """")
         AddHandler _telefono.OutputDataReceived, Sub(o, e)
                                                       If e.Data Is Nothing Then Return
                                                       SyncLock _lineas
@@ -64,7 +47,7 @@ Public Class TelefonoFalso
 
     ''' <summary>Runs "Phone.exe receive ..." or "Phone.exe network ..." for this phone.</summary>
     Public Sub Orden(ByVal ParamArray args As String())
-        Dim p = Lanzar(String.Join(" ", args.Select(Function(a) """" & a & """")) & " """ & Carpeta & """")
+        Dim p = StandIn.Lanzar("Phone", String.Join(" ", args.Select(Function(a) """" & a & """")) & " """ & Carpeta & """")
         p.WaitForExit()
         Assert.Equal(0, p.ExitCode)
     End Sub

@@ -259,15 +259,16 @@ A:
           End If
           ' anualdia/anualmes are placed in iFechaIni's year. If that date is still ahead it is
           ' used. Otherwise the last branch takes the following year, counted from today.
-          If CDate(Math.Min(TP.DR("anualdia"), Date.DaysInMonth(Year(iFechaIni), TP.DR("anualmes"))) & "/" & TP.DR("anualmes") & "/" & Format(iFechaIni, "yyyy") & Chr(32) & Format(TP.DR("hora"), "HH:mm")) > uTareaHasta Then
+          Dim diaAnual As Integer = Math.Min(TP.DR("anualdia"), Date.DaysInMonth(Year(iFechaIni), TP.DR("anualmes"))) ' 29/02 falls on 28/02 in other years
+          If CDate(diaAnual & "/" & TP.DR("anualmes") & "/" & Format(iFechaIni, "yyyy") & Chr(32) & Format(TP.DR("hora"), "HH:mm")) > uTareaHasta Then
 
-            uTareaHasta = CDate(Math.Min(TP.DR("anualdia"), Date.DaysInMonth(Year(iFechaIni), TP.DR("anualmes"))) & "/" & TP.DR("anualmes") & "/" & Format(iFechaIni, "yyyy") & Chr(32) & Format(TP.DR("hora"), "HH:mm"))
+            uTareaHasta = CDate(diaAnual & "/" & TP.DR("anualmes") & "/" & Format(iFechaIni, "yyyy") & Chr(32) & Format(TP.DR("hora"), "HH:mm"))
             vFechaProximaTarea = uTareaHasta
             vHayTarea = uTareaHasta < TP.DR("fechafin")
-          ElseIf CDate(Math.Min(TP.DR("anualdia"), Date.DaysInMonth(Year(iFechaIni), TP.DR("anualmes"))) & "/" & TP.DR("anualmes") & "/" & Format(iFechaIni, "yyyy") & Chr(32) & Format(TP.DR("hora"), "HH:mm")) = uTareaHasta Then
+          ElseIf CDate(diaAnual & "/" & TP.DR("anualmes") & "/" & Format(iFechaIni, "yyyy") & Chr(32) & Format(TP.DR("hora"), "HH:mm")) = uTareaHasta Then
             If uTareaHasta < CDate(iFechaIni & chr(32) & format(TP.DR("hora"),"HH:mm")) Then
               'Se ha perdido la de hoy. Va al año siguiente
-              uTareaHasta = CDate(Math.Min(TP.DR("anualdia"), Date.DaysInMonth(Year(iFechaIni), TP.DR("anualmes"))) & "/" & TP.DR("anualmes") & "/" & Format(iFechaIni, "yyyy") & Chr(32) & Format(TP.DR("hora"), "HH:mm"))
+              uTareaHasta = CDate(diaAnual & "/" & TP.DR("anualmes") & "/" & Format(iFechaIni, "yyyy") & Chr(32) & Format(TP.DR("hora"), "HH:mm"))
               uTareaHasta = DateAdd("yyyy", 1, uTareaHasta)
               vFechaProximaTarea = uTareaHasta
               vHayTarea = uTareaHasta < TP.DR("fechafin")
