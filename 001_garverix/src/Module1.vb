@@ -18,6 +18,7 @@ Module Module1
     End Function
     Public _frmSplash As frmSplash
     Private instanciaMutex As Mutex
+    Private instanciaBloqueo As IO.FileStream
     Public Function checkInstance() As Process
         ' Inicializar variables
         Dim actual As Process = Process.GetCurrentProcess()
@@ -58,6 +59,15 @@ Module Module1
             MsgBox("Ya existe una instancia de este programa abierta ...", MsgBoxStyle.OkOnly, ApplicationName)
             Exit Sub
         End If
+        ' Where a named mutex is local to its process (Mono), a lock on a file in the data folder,
+        ' held for the whole run, lets a second copy of the same user see the first.
+        instanciaBloqueo = New IO.FileStream(New clsPrerequisitos().PathProgramData & "instancia.lock", IO.FileMode.OpenOrCreate, IO.FileAccess.ReadWrite, IO.FileShare.ReadWrite)
+        Try
+            instanciaBloqueo.Lock(0, 1)
+        Catch ex As IO.IOException
+            MsgBox("Ya existe una instancia de este programa abierta ...", MsgBoxStyle.OkOnly, ApplicationName)
+            Exit Sub
+        End Try
         _frmSplash = New frmSplash
         _frmSplash.Show()
         Application.DoEvents()

@@ -359,6 +359,7 @@ Public Class ctrBandejaEntradaMovil
         If Not UsrListView1.SelectedItems(0).SubItems(2).Tag Then
             UsrListView1.SelectedItems(0).Font = UsrListView1.Font
             Conexiones.BBDD.consulta("update mensajesmovil set leido=true where idmensajemovil=" & UsrListView1.SelectedItems(0).Tag)
+            UsrListView1.SelectedItems(0).SubItems(2).Tag = True
             If StatusBarPanel2.Tag > 0 Then
                 StatusBarPanel2.Tag -= 1
                 reloadNumMensajes()

@@ -963,10 +963,11 @@ Public Class ctrBandejaSalida
                 If sMS_Mensajes.Count > 0 Then
                     _smsM.Send(sMS_Mensajes)
 
-                    ' Send returns before it has finished. DoEvents keeps window messages flowing
-                    ' until Finalizado is set.
+                    ' Send returns before it has finished; the phone's replies come through Invoke on
+                    ' the UI thread. The send thread just waits until Finalizado is set; on the UI
+                    ' thread DoEvents keeps window messages flowing meanwhile.
                     While Not _smsM.Finalizado
-                        Application.DoEvents()
+                        If InvokeRequired Then System.Threading.Thread.Sleep(50) Else Application.DoEvents()
                     End While
                 End If
             Else

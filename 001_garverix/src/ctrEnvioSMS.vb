@@ -2177,9 +2177,10 @@ Public Class ctrEnvioSMS
                 TabPage1.Controls.Add(CtrAutoCompleteTextBox1)
                 CtrAutoCompleteTextBox1.BringToFront()
 
-            ' Programmed sends take their recipients from the task, so the shared controls stay
-            ' wherever the previous tab left them.
+            ' Programmed sends take their recipients from the task. Only the sender strip is
+            ' moved.
             Case 3
+                TabPage2.Controls.Add(Panel1)
 
             Case 4
                 TabPage3.Controls.Add(Panel1)

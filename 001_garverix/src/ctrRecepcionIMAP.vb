@@ -712,9 +712,12 @@ Public Class ctrRecepcionIMAP
             End If
 
         Next
-        ' The highest UID is saved so that the next fetch asks only for newer messages.
+        ' The highest UID is saved so that the next fetch asks only for newer messages. It is
+        ' saved on the account row loaded afresh: other saves of the account leave _CT's copy stale.
         _CT.DR("UID") = uid
-        _CT.update()
+        Dim ctUID As New Cuenta(CLng(_CT.DR("idCuenta")))
+        ctUID.DR("UID") = uid
+        ctUID.update()
 
         RaiseEvent NuevosMensajes(_CT.SMSRecibidos.NumMensajesSinLeer)
 

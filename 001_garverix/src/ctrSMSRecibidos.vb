@@ -527,7 +527,7 @@ Public Class ctrSMSRecibidos
 
         ElseIf AgrupaNoAgruparToolStripMenuItem.Checked Then
 
-            CtrConversacion1.cargar(CType(lt.Tag, DataRow).Item("de"), lt.Text)
+            CtrConversacion1.cargar(CType(lt.Tag, DataRow).Item("de"), lt.SubItems(1).Text)
 
         End If
 
@@ -1133,6 +1133,7 @@ Public Class ctrSMSRecibidos
         lvbuscar.cargar(ListView1)
         ' Modal here, unlike the context-menu Buscar, which opens the same form modelessly.
         lvbuscar.ShowDialog()
+        lvbuscar.Dispose()
 
     End Sub
 
@@ -1148,6 +1149,7 @@ Public Class ctrSMSRecibidos
         ' Filtrado is raised while the dialog is open. The handler is detached afterwards so the
         ' dialog holds no reference to this control.
         RemoveHandler onf.Filtrado, AddressOf Filtrado
+        onf.Dispose()
     End Sub
 
     ''' <summary>

@@ -545,11 +545,11 @@ Partial Public Class frmMainNew
         RestoreWindow()
     End Sub
     Private Sub RestoreWindow()
-        ' Shown before the state is set to Normal, because a hidden form cannot be restored or
-        ' focused.
+        ' The state is set to Normal before the form is shown, so that Resize does not find it
+        ' still minimised and hide it again.
+        Me.WindowState = FormWindowState.Normal
         Me.Show()
         Me.NotifyIcon1.Visible = False
-        Me.WindowState = FormWindowState.Normal
         Me.Focus()
     End Sub
 

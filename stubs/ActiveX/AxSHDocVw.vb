@@ -1,6 +1,7 @@
 ' Stand-in for the Internet Explorer WebBrowser ActiveX wrapper (AxSHDocVw.AxWebBrowser, its
 ' events and their argument classes). The page is kept here as HTML text: Navigate downloads it
-' (WebClient, raising ProgressChange, then DocumentComplete or NavigateError), and Document is a
+' (WebClient, raising ProgressChange, then DocumentComplete or NavigateError) and decodes it with
+' the charset that the response names (UTF-8 when it names none), and Document is a
 ' late-bound object with write(html), close(), getElementById(id).innerHTML and forms by name
 ' (Document.form.field.Value, the field's value attribute). The page is shown in a WinForms
 ' WebBrowser where it can render; Mono's WebBrowser has no engine here, so on Mono the page's
@@ -60,8 +61,8 @@ Namespace AxSHDocVw
             End If
             _cliente = New WebClient
             AddHandler _cliente.DownloadProgressChanged, AddressOf Cliente_Progreso
-            AddHandler _cliente.DownloadStringCompleted, AddressOf Cliente_Completado
-            _cliente.DownloadStringAsync(New Uri(url))
+            AddHandler _cliente.DownloadDataCompleted, AddressOf Cliente_Completado
+            _cliente.DownloadDataAsync(New Uri(url))
         End Sub
 
         Private Sub Cliente_Progreso(ByVal sender As Object, ByVal e As DownloadProgressChangedEventArgs)
@@ -69,14 +70,15 @@ Namespace AxSHDocVw
             RaiseEvent ProgressChange(Me, New DWebBrowserEvents2_ProgressChangeEvent(CInt(Math.Min(e.BytesReceived, total)), CInt(total)))
         End Sub
 
-        Private Sub Cliente_Completado(ByVal sender As Object, ByVal e As DownloadStringCompletedEventArgs)
+        Private Sub Cliente_Completado(ByVal sender As Object, ByVal e As DownloadDataCompletedEventArgs)
             If e.Cancelled OrElse sender IsNot _cliente Then Exit Sub
             RaiseEvent ProgressChange(Me, New DWebBrowserEvents2_ProgressChangeEvent(0, 0))
             If e.Error IsNot Nothing Then
                 _documento.Cargar("<p>" & WebUtility.HtmlEncode(_url & ": " & e.Error.Message) & "</p>")
                 RaiseEvent NavigateError(Me, New DWebBrowserEvents2_NavigateErrorEvent())
             Else
-                _documento.Cargar(e.Result)
+                Dim charset As Match = Regex.Match(If(_cliente.ResponseHeaders(HttpResponseHeader.ContentType), ""), "charset\s*=\s*""?([\w.:-]+)", RegexOptions.IgnoreCase)
+                _documento.Cargar(If(charset.Success, System.Text.Encoding.GetEncoding(charset.Groups(1).Value), System.Text.Encoding.UTF8).GetString(e.Result))
                 RaiseEvent DocumentComplete(Me, New DWebBrowserEvents2_DocumentCompleteEvent())
             End If
         End Sub

@@ -139,10 +139,16 @@ Public Class ImapTests
         Return CLng(c.DR("idCuenta"))
     End Function
 
-    ''' <summary>One session of the receiver, as ctrLog starts it: account, then Conectar.</summary>
+    ''' <summary>
+    ''' One session of the receiver, as ctrLog starts it: account, then Conectar. Meanwhile the
+    ''' account row is saved elsewhere, as the balance refresh does.
+    ''' </summary>
     Private Shared Function Recibir(ByVal id As Long) As Boolean
         Using r As New ctrRecepcionIMAP
             r.CargarCuenta(New Cuenta(id, Conexiones.BBDD))
+            Dim saldo As New Cuenta(id, Conexiones.BBDD)
+            saldo.DR("saldo") = 50
+            Assert.False(saldo.update().HayError)
             Return r.Conectar()
         End Using
     End Function
