@@ -546,8 +546,13 @@ Partial Public Class frmMainNew
     End Sub
     Private Sub RestoreWindow()
         ' The state is set to Normal before the form is shown, so that Resize does not find it
-        ' still minimised and hide it again.
+        ' still minimised and hide it again. Under X the window manager reports the restored
+        ' state a moment later, so that is waited for (a second at most).
         Me.WindowState = FormWindowState.Normal
+        Dim limite As Date = Now.AddSeconds(1)
+        While Me.WindowState = FormWindowState.Minimized AndAlso Now < limite
+            Application.DoEvents()
+        End While
         Me.Show()
         Me.NotifyIcon1.Visible = False
         Me.Focus()
