@@ -27,7 +27,7 @@ Module Module1
         For Each otro As Process In otros
             If otro.Id <> actual.Id Then
                 ' Direcciones de los programas
-                If System.Reflection.Assembly.GetExecutingAssembly().Location = actual.MainModule.FileName Then
+                If System.Reflection.Assembly.GetExecutingAssembly().Location = otro.MainModule.FileName Then
                     Return otro
                 End If
             End If
