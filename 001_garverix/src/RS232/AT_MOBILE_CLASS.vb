@@ -26,7 +26,8 @@ Namespace RS232
         Private _Semaforo As TSepmaforo = TSepmaforo.S0
         Private _SalvarLOG As Boolean = False
         ''' <summary>
-        ''' Keys are "store|id" for messages that arrived while S1 was held. Values are unused.
+        ''' Keys are "store|id" for messages that arrived while S1 was held or a command was waiting
+        ''' for its reply. Values are unused.
         ''' </summary>
         Private _MensajesArrived As Hashtable = New Hashtable
 
@@ -425,6 +426,7 @@ Namespace RS232
         ''' </summary>
         Public Sub close()
             _Sincronizamos = False
+            _bufferRecepcion = ""
             If _IsConnectToMovil Then LOG.log.newLog(LOG.clsLogsEvent.eModoLog.viewapp, LOG.clsLogsEvent.eTipoLog._Info, "Desconectado del Móvil " & AT_CGNMI & " (" & Me.RS232.PortName & ")")
             _IsConnectToMovil = False
             RaiseEvent EstadoAbierto(False)
@@ -497,7 +499,6 @@ Namespace RS232
             Catch ex As System.TimeoutException
                 Dim del As WriteDataCloseDelegate = AddressOf close
                 _form.Invoke(del)
-                close()
             Catch ex As Exception
                 Dim del As WriteDataCloseDelegate = AddressOf close
                 _form.Invoke(del)
@@ -909,12 +910,13 @@ Namespace RS232
         End Function
 
         ''' <summary>
-        ''' A read requested while a phone-book operation holds S1 is queued as "store|id" for the
+        ''' A read requested while a phone-book operation holds S1, or while another command is
+        ''' waiting for its reply, is queued as "store|id" for the
         ''' timer, and False is returned. Otherwise the method takes S2, selects the store, issues
         ''' AT+CMGR and waits up to 1 s. It releases the semaphore to S0 when done.
         ''' </summary>
         Public Function comandoLeerMensaje(ByVal store As String, ByVal id As String) As Boolean
-            If _Semaforo = TSepmaforo.S1 Then
+            If _Semaforo = TSepmaforo.S1 Or _Sincronizamos Then
                 If Not _MensajesArrived.ContainsKey(store & "|" & id) Then
                     _MensajesArrived.Add(store & "|" & id, "")
                 End If
@@ -1000,6 +1002,7 @@ Namespace RS232
                         End If
                     Next
                 End If
+                Return True
             End If
         End Function
 
@@ -1019,6 +1022,7 @@ Namespace RS232
                 For i = 1 To _MesnajesStoreTAM
                     comandoLeerMensajeInterno(i)
                 Next
+                Return True
             End If
         End Function
 
@@ -1049,7 +1053,7 @@ Namespace RS232
             _Comando.key = 13
             _Comando.Comando = "at+cmgs=" & Longitud_del_PDU
             _Comando.parnnet = ""
-            write(_Comando.Comando)
+            Return write(_Comando.Comando)
         End Function
 
         Public Function comandoEnviarMensajesWapPush(ByVal movil As String, ByVal mensaje As String) As Boolean
@@ -1068,7 +1072,7 @@ Namespace RS232
             _Comando.key = 13
             _Comando.Comando = "at+cmgs=" & Longitud_del_PDU
             _Comando.parnnet = ""
-            write(_Comando.Comando)
+            Return write(_Comando.Comando)
         End Function
 
 
@@ -1086,6 +1090,7 @@ Namespace RS232
         End Function
 
         Private _pduSTR As String
+        Private _bufferRecepcion As String = ""
 
         ''' <summary>
         ''' Runs on the UI thread through _form.Invoke. The first line that is not a result code and
@@ -1095,7 +1100,14 @@ Namespace RS232
         ''' _Sincronizamos, which lets the waiting Sincronizar loop return.
         ''' </summary>
         Private Sub DataRecibido(ByVal texto As String)
-            Dim lineas As String() = Split(texto, vbCrLf)
+            ' A trailing piece without CRLF is kept for the next call, except the ">" prompt.
+            Dim lineas As String() = Split(_bufferRecepcion & texto, vbCrLf)
+            _bufferRecepcion = lineas(lineas.Length - 1)
+            If _bufferRecepcion.Trim = ">" Then
+                _bufferRecepcion = ""
+            Else
+                lineas(lineas.Length - 1) = ""
+            End If
             Dim rl As String
             For Each rl In lineas
                 rl = rl.Trim
@@ -1119,9 +1131,11 @@ Namespace RS232
                                 Dim _ex As New System.Text.RegularExpressions.Regex(_AT_CNMI_NOTIFY_PARNNER)
                                 Dim m As System.Text.RegularExpressions.Match = _ex.Match(rl)
                                 LOG.log.newLog(LOG.clsLogsEvent.eModoLog.savefile, LOG.clsLogsEvent.eTipoLog._DEBUG, "Nuevo mensaje: " & m.Groups(1).Value & " " & m.Groups(2).Value)
-                                ' This is called from inside DataRecibido. The read's own reply is
-                                ' handled by further DataRecibido calls that Sincronizar pumps
-                                ' through DoEvents, and _Comando is replaced by the read command.
+                                ' This is called from inside DataRecibido. While a command waits
+                                ' for its reply, the read is queued for the timer. Otherwise the
+                                ' read's own reply is handled by further DataRecibido calls that
+                                ' Sincronizar pumps through DoEvents, and _Comando is replaced by
+                                ' the read command.
                                 comandoLeerMensaje(m.Groups(1).Value, m.Groups(2).Value)
                             End If
                         ElseIf _AT_CNMI_NOTIFY2.ToUpper = Mid(rl.ToUpper, 1, _AT_CNMI_NOTIFY2.ToUpper.Length) Then
@@ -1254,6 +1268,7 @@ Namespace RS232
                         Try
                             ' Group numbers come from the profile. With the default pattern,
                             ' "(1-250),40,20" gives groups 1 to 3 as 250, 40 and 20.
+                            If Not m.Groups(_AT_CPBR_CFG_TAMAGENDA_POS).Success Or Not m.Groups(_AT_CPBR_CFG_TAMAGENDA_POS_MIN).Success Then Throw New FormatException()
                             _AT_CPBR_CFG_TAMMINAGENDA_VALUE = m.Groups(_AT_CPBR_CFG_TAMAGENDA_POS_MIN).Value
                             _AT_CPBR_CFG_TAMAGENDA_VALUE = m.Groups(_AT_CPBR_CFG_TAMAGENDA_POS).Value
                         Catch ex As Exception
@@ -1263,11 +1278,13 @@ Namespace RS232
                             _AT_CPBR_CFG_TAMAGENDA_VALUE = 50
                         End Try
                         Try
+                            If Not m.Groups(_AT_CPBR_CFG_TAMNOMBRE_POS).Success Then Throw New FormatException()
                             _AT_CPBR_CFG_TAMNOMBRE_VALUE = m.Groups(_AT_CPBR_CFG_TAMNOMBRE_POS).Value
                         Catch ex As Exception
                             _AT_CPBR_CFG_TAMNOMBRE_VALUE = 30
                         End Try
                         Try
+                            If Not m.Groups(_AT_CPBR_CFG_TAMMOVIL_POS).Success Then Throw New FormatException()
                             _AT_CPBR_CFG_TAMMOVIL_VALUE = m.Groups(_AT_CPBR_CFG_TAMMOVIL_POS).Value
                         Catch ex As Exception
                             _AT_CPBR_CFG_TAMMOVIL_VALUE = 15
@@ -1386,7 +1403,6 @@ Namespace RS232
                             If Mid(rl, 1, 5).ToUpper = "+CMGL" Then
                                 If aux <> "" Then
                                     Dim mensaje As mensajeBuzon = analiceMensajeBandejaSalida(aux)
-                                    If mensaje.Visible Then RaiseEvent NuevoMensajeRecibidoPeticion(_key, mensaje.from, mensaje.mensaje, mensaje.fecha)
 
                                     If mensaje.Visible Then
                                         RaiseEvent NuevoMensajeRecibidoPeticion(_key, mensaje.from, mensaje.mensaje, mensaje.fecha)
