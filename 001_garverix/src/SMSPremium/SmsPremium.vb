@@ -126,7 +126,7 @@ Namespace SMSPremium
 
                     ' CDate throws on an unparsable platform date, which ends the loop and skips
                     ' the remaining messages.
-                    newMSG.DR.Item("fechaLlegadaPlataforma") = CDate(msg.fecha)
+                    newMSG.DR.Item("fechaLlegadaPlataforma") = If(msg.fecha = "", Now, CDate(msg.fecha))
                     ' Counts every processed message, including failed saves and rewrites of
                     ' existing rows.
                     nNuevos += 1

@@ -14,7 +14,7 @@ Public Class clsGetSMS
 
         Dim postLogin As String = _
          "usuario=" & user & _
-         "&password=" & pass & _
+         "&password=" & System.Uri.EscapeDataString(If(pass, "")) & _
          "&tag=" & clave & _
          "&tiemporesp=20&n_men=" & nMensajes & _
          "&pila=1&last=" & lastMesagge & "&ver=" & Franja
@@ -44,7 +44,7 @@ Public Class clsGetSMS
                     m.codigo = campos(1)
                     m.movil = campos(2)
                     m.mensaje = campos(3)
-                    m.fecha = campos(4)
+                    If campos.Length > 4 Then m.fecha = campos(4)
                     oMensajes.Add(m)
                 End If
             Next
@@ -64,7 +64,7 @@ Public Class clsGetSMS
 
         Dim postLogin As String = _
          "usuario=" & user & _
-         "&password=" & pass & _
+         "&password=" & System.Uri.EscapeDataString(If(pass, "")) & _
          "&tag=" & clave & _
          "&tiemporesp=20&n_men=" & nMensajes & _
          "&pila=1&last=" & lastMesagge & "&ver=D"
@@ -82,7 +82,7 @@ Public Class clsGetSMS
                 m.codigo = campos(1)
                 m.movil = campos(2)
                 m.mensaje = campos(3)
-                m.fecha = campos(4)
+                If campos.Length > 4 Then m.fecha = campos(4)
                 oMensajes.Add(m)
             End If
         Next
@@ -104,7 +104,7 @@ Public Class clsGetSMS
 
         Dim postLogin As String = _
          "usuario=" & user & _
-         "&password=" & pass & _
+         "&password=" & System.Uri.EscapeDataString(If(pass, "")) & _
          "&tag=" & clave & _
          "&tiemporesp=20&n_men=" & nMensajes & _
          "&pila=1&last=" & lastMesagge
@@ -154,7 +154,7 @@ Public Class clsGetSMS
         If host = "" Then host = "https://sms-gateway.example"
         Dim url As String = host & "/telapp/menviTag.php"
         Dim postLogin As String = "u=" & user & _
-        "&p=" & password & _
+        "&p=" & System.Uri.EscapeDataString(If(password, "")) & _
         "&t=" & clave
         Dim content As String
         Try
