@@ -40,9 +40,9 @@ Public Class clsConfig
                     ' its exceptions reach the caller.
                     miclave = Registry.LocalMachine.OpenSubKey(STRREGKEY, True)
                     If miclave Is Nothing Then
-                        ' The key returned by CreateSubKey is discarded, and the key is reopened
+                        ' The key returned by CreateSubKey is closed, and the key is reopened
                         ' with write access.
-                        Registry.LocalMachine.CreateSubKey(STRREGKEY)
+                        Registry.LocalMachine.CreateSubKey(STRREGKEY).Close()
                         miclave = Registry.LocalMachine.OpenSubKey(STRREGKEY, True)
                     End If
                 Catch ex As Exception
@@ -52,7 +52,7 @@ Public Class clsConfig
             Case TipoConfig.usuario
                 miclave = Registry.CurrentUser.OpenSubKey(STRREGKEY, True)
                 If miclave Is Nothing Then
-                    Registry.CurrentUser.CreateSubKey(STRREGKEY)
+                    Registry.CurrentUser.CreateSubKey(STRREGKEY).Close()
                     miclave = Registry.CurrentUser.OpenSubKey(STRREGKEY, True)
                 End If
         End Select
@@ -74,8 +74,11 @@ Public Class clsConfig
                 ' HKCU a value named clave.
                 Registry.LocalMachine.DeleteSubKey(STRREGKEY + "\" + clave)
             Case TipoConfig.usuario
-                Registry.CurrentUser.OpenSubKey(STRREGKEY, True).DeleteValue(clave)
+                Using regclave As RegistryKey = Registry.CurrentUser.OpenSubKey(STRREGKEY, True)
+                    regclave.DeleteValue(clave)
+                End Using
         End Select
+        Return True
     End Function
 
     Function MelbetoSMSEnSitioConfianza() As Boolean
@@ -85,7 +88,9 @@ Public Class clsConfig
             miclave = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Internet Settings\ZoneMap\EscDomains\mensajessms.example", False)
             ' Both values must equal "2". A missing key leaves miclave Nothing, and the resulting
             ' exception is caught and gives False.
-            Return (miclave.GetValue("http") = "2" And miclave.GetValue("https") = "2")
+            Dim resultado As Boolean = (miclave.GetValue("http") = "2" And miclave.GetValue("https") = "2")
+            miclave.Close()
+            Return resultado
         Catch ex As Exception
             Return False
         End Try
@@ -95,13 +100,15 @@ Public Class clsConfig
         Try
             Dim miclave As RegistryKey = Nothing
 
-            miclave = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Internet Settings\ZoneMap\EscDomains", True)
-            miclave = miclave.CreateSubKey("mensajessms.example")
+            Dim padre As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Internet Settings\ZoneMap\EscDomains", True)
+            miclave = padre.CreateSubKey("mensajessms.example")
+            padre.Close()
 
             ' The values are stored as DWord, and the check above compares what it reads back with
             ' the string "2".
             miclave.SetValue("http", "2", Microsoft.Win32.RegistryValueKind.DWord)
             miclave.SetValue("https", "2", Microsoft.Win32.RegistryValueKind.DWord)
+            miclave.Close()
 
             Return True
         Catch ex As Exception
