@@ -30,6 +30,8 @@ Public Class clsHTTP
                 s = w.GetResponseStream()
                 sr = New IO.StreamReader(s, g)
                 result = sr.ReadToEnd()
+                sr.Close()
+                w.Close()
                 w.Close()
                 res.fallo = False
                 res.ContenidoWeb = result
@@ -70,6 +72,8 @@ Public Class clsHTTP
                 s = w.GetResponseStream()
                 sr = New IO.StreamReader(s, g)
                 result = sr.ReadToEnd()
+                sr.Close()
+                w.Close()
                 res.fallo = False
                 res.ContenidoWeb = result
                 Return res
