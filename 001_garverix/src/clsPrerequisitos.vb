@@ -95,7 +95,7 @@ Public Class clsPrerequisitos
             Dim versionString As String = System.Windows.Forms.Application.ProductVersion
             Dim vv() As String = versionString.Split(New [Char]() {"."c})
             If vv.GetLength(0) > 2 Then
-                versionBuild = vv(0) & "." & vv(1) & "." & vv(2) & " (Build. " & vv(3) & ")"
+                versionBuild = vv(0) & "." & vv(1) & "." & vv(2) & If(vv.GetLength(0) > 3, " (Build. " & vv(3) & ")", "")
             Else
                 versionBuild = ""
             End If
@@ -129,7 +129,7 @@ Public Class clsPrerequisitos
             If (regkey Is Nothing) Then
                 Return ""
             Else
-                p = regkey.GetValue("Path")
+                p = CStr(regkey.GetValue("Path", ""))
                 regkey.Close()
                 If p.Trim = "" Then
                     Return ""
