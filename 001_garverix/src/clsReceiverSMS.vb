@@ -113,7 +113,7 @@ Public Class clsReceiverSMS
         _username = username
         _password = passowrd
         _TIMER.Enabled = False
-        _TIMER.Interval = _TiempoRefresco
+        _TIMER.Interval = _TiempoRefresco * 1000
     End Sub
 
     Public Sub New(ByVal username As String, ByVal passowrd As String, ByVal nextuid As Long)
@@ -121,18 +121,18 @@ Public Class clsReceiverSMS
         _username = username
         _password = passowrd
         _TIMER.Enabled = False
-        _TIMER.Interval = _TiempoRefresco
+        _TIMER.Interval = _TiempoRefresco * 1000
     End Sub
 
     Public Sub New(ByVal nextuid As Long)
         _NEXTUID = nextuid
         _TIMER.Enabled = False
-        _TIMER.Interval = _TiempoRefresco
+        _TIMER.Interval = _TiempoRefresco * 1000
     End Sub
 
     Public Sub New()
         _TIMER.Enabled = False
-        _TIMER.Interval = _TiempoRefresco
+        _TIMER.Interval = _TiempoRefresco * 1000
     End Sub
 
 #End Region
@@ -307,7 +307,7 @@ Public Class clsReceiverSMS
             Dim ultimoUID As Object = GetLastUID()
             ' Mail counts as new when the last UID has reached _NEXTUID. With _NEXTUID 341, a last
             ' UID of 341 gives True.
-            If ultimoUID >= _NEXTUID Then
+            If ultimoUID > 0 AndAlso ultimoUID >= _NEXTUID Then
                 Return True
             Else
                 Return False
