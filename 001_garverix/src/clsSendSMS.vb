@@ -528,9 +528,6 @@ Public Class clsSendSMS
         ' 500, so "800" becomes 500.
         If lotes < 0 Then lotes = 25
         If lotes > 500 Then lotes = 500
-        ' This replaces the configured size with the message count. As a result lote never exceeds
-        ' lotes, and all messages go out in the single Send after the loop.
-        lotes = mensajes.Count
 
         Dim mens As SMS_Mensaje
         Dim mens_Mensajes As New SMS_Mensajes
@@ -551,7 +548,7 @@ Public Class clsSendSMS
                         Return sms.RXAutentificacion.Saldo
                     End If
                 End If
-                lote = 0
+                lote = 1
                 mens_Mensajes = New SMS_Mensajes
                 Threading.Thread.Sleep(1000)
             End If
@@ -580,9 +577,9 @@ Public Class clsSendSMS
         Dim idtipomensaje As Integer
         Dim NombreContacto As String
         Dim remitente As String
-        ' Holds the outbox row of the first accepted part-1 result. Later failed results copy its
-        ' account, type, contact, date and sender into new outbox rows. It stays Nothing until
-        ' such a result is seen, so a failure listed before any success is only logged as lost.
+        ' Holds the outbox row of the last accepted part-1 result. Failed later parts (part > 1)
+        ' copy its account, type, contact, date and sender into a new outbox row. It stays Nothing
+        ' until such a result is seen, so such a failure before any success is only logged as lost.
         Dim msg_error As DataRow
         Dim permitir As Boolean = True
 
@@ -832,17 +829,9 @@ Public Class clsSendSMS
                         If msg_error Is Nothing Then
                             LOG.log.newLog(LOG.clsLogsEvent.eModoLog.savefile, LOG.clsLogsEvent.eTipoLog._Error, "Mensaje enviado/no enviado a mensajes enviados cuenta (" & sms.Usuario & IIf(sms.Remitente = "", "", "-" & sms.Remitente) & ") -> " & result.Destino & " (" & result.Comentario & ") " & " ERROR: Mensaje no enviado y perdido - " & result.Destino & " -> " & result.Mensaje)
                         Else
-                            ' Builds an outbox row from msg_error's type, account, contact, date
-                            ' and sender, with this result's text and destination.
-                            Dim msg1 As New BandejaSalida.MensajeBandejaSalida(0, BBDDEnvio)
-                            msg1.DR("idtipomensaje") = msg_error("idtipomensaje")
-                            msg1.DR("idCuenta") = msg_error("idCuenta")
-                            msg1.DR("NombreContacto") = msg_error("NombreContacto")
-                            msg1.DR("Fecha") = msg_error("Fecha")
-                            msg1.DR("Remitente") = msg_error("remitente")
-                            msg1.DR("NombreContacto") = msg_error("NombreContacto")
-                            msg1.DR("mensaje") = result.Mensaje
-                            msg1.DR("destinatario") = result.Destino
+                            ' The message keeps its own outbox row and data; only the sending
+                            ' machine is recorded on it.
+                            Dim msg1 As New BandejaSalida.MensajeBandejaSalida(clave, BBDDEnvio)
 
                             ' The sender is the machine name followed by the SESSIONNAME variable,
                             ' cut to 30 characters; "PC01" and "Console" give "PC01Console". On an
