@@ -66,6 +66,7 @@ Public Class clsSendByMovil
                     tamano = tamano + (num * 6)
                 End If
                 num = ((tamano - 1) \ 160) + 1
+                If num > 9 Then c = 8
 
 
                 Dim mnsj As SMS_Mensaje
@@ -124,7 +125,7 @@ Public Class clsSendByMovil
     ''' Only types 0, 1 and 6 are sent.
     ''' </summary>
     Public Function SendUno() As Boolean
-        If _mensajes.Count = 0 Then
+        If _mensajes.Count = 0 OrElse (_stop AndAlso _mensajes.Item(0).key.Split("b")(1) = "1") Then
             _Finalizado = True
             RaiseEvent MensajesEnviados()
             Return False
@@ -151,6 +152,9 @@ Public Class clsSendByMovil
                 _mensajes.Remove(_mensaje)
 
                 RS232.AT_MOBILE_PERSISTENT.AT_MOBILE.comandoEnviarMensajesWapPush(_movil, Replace(_textoMensaje, "http://", ""))
+            Case Else
+                _mensajes.Remove(_mensaje)
+                Return SendUno()
         End Select
 
     End Function
@@ -211,9 +215,9 @@ Public Class clsSendByMovil
             If subid > 1 Then
 
                 Dim BandejaSalida As New garverix.BandejaSalida.MensajeBandejaSalida(id, Conexiones.BBDDEnvio)
-                ' Part 1 deletes the outbox row when it is moved, so later parts usually find
-                ' nothing and only write the log line.
-                If BandejaSalida.DR Is Nothing Then
+                ' Part 1 deletes the outbox row when it is moved, so later parts find only a new,
+                ' empty row and just write the log line. A row left by a failed part 1 stays.
+                If BandejaSalida.DR Is Nothing OrElse BandejaSalida.DR.RowState = DataRowState.Detached OrElse Not _EnviadoPrimario Then
 
                 Else
                     __DR = BandejaSalida.DR
@@ -245,6 +249,7 @@ Public Class clsSendByMovil
                 Dim BandejaSalida As New garverix.BandejaSalida.MensajeBandejaSalida(id, Conexiones.BBDDEnvio)
                 ' Saved so that failures of the later parts can rebuild an outbox record from it.
                 __DR = BandejaSalida.DR
+                _EnviadoPrimario = True
 
                 'Trasladamos a Bandeja de Mensajes Enviados
                 Dim bandejaEnviados As New garverix.BandejaEnviados.MensajeEnviados(0, Conexiones.BBDDEnvio)
