@@ -82,6 +82,10 @@ Public Class ctrAutoCompleteTextBox
                 End If
             End If
         Next
+        If Me.TextBox1.ForeColor = Color.DarkGray Then
+            Me.TextBox1.Text = ""
+            Me.TextBox1.ForeColor = Color.Black
+        End If
         ' The separator "; " is added unless the text is empty or already ends with ";".
         Me.TextBox1.Text = Me.TextBox1.Text & IIf(Me.TextBox1.Text.Trim.EndsWith(";") Or Me.TextBox1.Text.Trim = "", "", "; ") & str.ToString
     End Sub
@@ -241,7 +245,10 @@ Public Class ctrAutoCompleteTextBox
         If IsSelected And Not IsComboBoxEdit Then
             RectBrush = New SolidBrush(Colores.Color1)
             gr.FillRectangle(RectBrush, r)
-            gr.DrawRectangle(New Pen(Colores.Color2), r)
+            Using p As New Pen(Colores.Color2)
+                gr.DrawRectangle(p, r)
+            End Using
+            RectBrush.Dispose()
         Else
             RectBrush = Brushes.White
             gr.FillRectangle(RectBrush, e.Bounds)
@@ -268,6 +275,7 @@ Public Class ctrAutoCompleteTextBox
         Dim multiBrush As SolidBrush = New SolidBrush(col)
 
         e.Graphics.FillRectangle(multiBrush, x - 20, y + 2, 10, 10)
+        multiBrush.Dispose()
 
         e.Graphics.DrawString(item, Me.ListBox1.Font, Brushes.Black, x, y)
     End Sub
@@ -341,8 +349,8 @@ Public Class ctrAutoCompleteTextBox
     Private Sub TextBox1_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.TextChanged
         If Me.TextBox1.ForeColor = Color.DarkGray Then
             Me.TextBox1.ForeColor = Color.Black
-            ' Any text assigned while the placeholder is showing, such as a drop or an appended
-            ' contact, has the placeholder removed from it here.
+            ' Any text assigned while the placeholder is showing, such as a number set from another
+            ' screen, has the placeholder removed from it here.
             Me.TextBox1.Text = Replace(Me.TextBox1.Text, TextoDefecto, "")
         End If
     End Sub
