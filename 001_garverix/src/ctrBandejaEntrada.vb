@@ -381,7 +381,7 @@ Public Class ctrBandejaEntrada
     Private Sub MenuListViewResponder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuListViewResponder.Click
         ' When the account's AsyncTag is set, unanswered messages are answered through
         ' frmRespuestaAsincrona and answered ones go to the send screen.
-        If CType(TreeView1.SelectedNode.Tag, SMSPremium.CuentaSMSPremium).DR("AsyncTag") Then
+        If CType(UsrListView1.Tag.Tag, SMSPremium.CuentaSMSPremium).DR("AsyncTag") Then
             Dim mensaje As New SMSPremium.MensajeBBDD(CLng(UsrListView1.SelectedItems(0).Tag))
             If mensaje Is Nothing Then
                 RespuestaAsincrona()
@@ -398,7 +398,7 @@ Public Class ctrBandejaEntrada
 
         Dim oformRespuestaAsincrona As New frmRespuestaAsincrona()
         oformRespuestaAsincrona.Tag = UsrListView1.SelectedItems(0).Tag
-        oformRespuestaAsincrona.lblTelefono.Tag = TreeView1.SelectedNode.Tag
+        oformRespuestaAsincrona.lblTelefono.Tag = UsrListView1.Tag.Tag
         oformRespuestaAsincrona.lblTelefono.Text = UsrListView1.SelectedItems(0).SubItems(1).Tag
         oformRespuestaAsincrona.lblTexto.Text = UsrListView1.SelectedItems(0).SubItems(2).Text
         AddHandler oformRespuestaAsincrona.Respondido, AddressOf Me.respondidoAsincrono
@@ -440,7 +440,7 @@ Public Class ctrBandejaEntrada
             MsgBox("Error al marcar el mensaje como contestado", MsgBoxStyle.Information, ApplicationName)
         Else
             marcarElementoComoLeido(UsrListView1.SelectedItems(0))
-            Me.StatusBarPanel2.Text = "Mensaje contestado. Cuenta: " & TreeView1.SelectedNode.Tag.DR("descripcion")
+            Me.StatusBarPanel2.Text = "Mensaje contestado. Cuenta: " & UsrListView1.Tag.Tag.DR("descripcion")
             Me.Timer1.Enabled = True
         End If
     End Sub
@@ -515,7 +515,7 @@ Public Class ctrBandejaEntrada
             obj.txtMovil.Text = UsrListView1.SelectedItems(0).SubItems(1).Tag
             Try
                 ' Any failure here leaves the name box empty rather than stopping the dialog.
-                obj.txtNombre.Text = CType(TreeView1.SelectedNode.Tag, SMSPremium.CuentaSMSPremium).DR("descripcion") & "-" & UsrListView1.SelectedItems(0).SubItems(1).Tag
+                obj.txtNombre.Text = CType(UsrListView1.Tag.Tag, SMSPremium.CuentaSMSPremium).DR("descripcion") & "-" & UsrListView1.SelectedItems(0).SubItems(1).Tag
             Catch ex As Exception
 
             End Try
@@ -530,7 +530,7 @@ Public Class ctrBandejaEntrada
                 ' Each line is "<account>-<shown sender>", a tab, then the shown sender, e.g.
                 ' "Ventas-600111222" TAB "600111222". It uses the subitem Text, so a sender
                 ' already shown by name contributes the name, not the number.
-                listado = listado & CType(TreeView1.SelectedNode.Tag, SMSPremium.CuentaSMSPremium).DR("descripcion") & "-" & lt.SubItems(1).Text & Chr(9) & lt.SubItems(1).Text & vbNewLine
+                listado = listado & CType(UsrListView1.Tag.Tag, SMSPremium.CuentaSMSPremium).DR("descripcion") & "-" & lt.SubItems(1).Text & Chr(9) & lt.SubItems(1).Text & vbNewLine
             Next
             Dim objForm As New frmImportContact
             objForm.SendContacto(listado)
