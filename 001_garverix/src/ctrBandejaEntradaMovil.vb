@@ -210,6 +210,9 @@ Public Class ctrBandejaEntradaMovil
         lt.SubItems.Add(mensaje).Tag = False
         lt.Font = New Font(UsrListView1.Font, FontStyle.Bold)
         lt.Tag = id
+        StatusBarPanel1.Tag += 1
+        StatusBarPanel2.Tag += 1
+        reloadNumMensajes()
         'Log de eventos
         Eventos.evento.newLog(Eventos.clsEvent.eModoEvent.LlegaMensajeMovil, "")
         lt = Nothing
