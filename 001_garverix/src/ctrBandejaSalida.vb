@@ -14,6 +14,7 @@ Public Class ctrBandejaSalida
     Private _paraEnvioImportacionAutomatica As Boolean
     Private _paraEnvio As Boolean
     Private _estamosEnviando As Boolean
+    Private _cancelarEnvio As Boolean
 
     Public Sub BloquearEnvioManualBandejaSalida(ByVal bloqueamos As Boolean)
         _paraEnvioManualABandejaSalida = bloqueamos
@@ -359,11 +360,11 @@ Public Class ctrBandejaSalida
                     Dim p() As String = Split(wap, ":wp:")
                     LI.SubItems.Add("[WAP] " & p(2) & ": " & p(1))
             End Select
-            Eventos.evento.newLog(Eventos.clsEvent.eModoEvent.progressAction, CStr(CInt(100 * totalMsg / ds.Tables(0).Rows.Count)))
+            Eventos.evento.newLog(Eventos.clsEvent.eModoEvent.progressAction, CStr(CInt(100 * UsrListView1.Items.Count / ds.Tables(0).Rows.Count)))
 
-            ' Rows with an id below CONTROLENVIO are left out by the sending queries. They are
+            ' Rows with an id at or below CONTROLENVIO are left out by the sending queries. They are
             ' marked orange here and the warning is raised.
-            If LI.Tag < ControlEnvioINTERNO Then
+            If LI.Tag <= ControlEnvioINTERNO Then
                 LI.ForeColor = Color.DarkOrange
                 ActivarForzarEnvio()
             End If
@@ -473,7 +474,6 @@ Public Class ctrBandejaSalida
 
 
         End Select
-        LI.SubItems.Add(mensaje)
         UsrListView1.AutoResizeColumns(ColumnHeaderAutoResizeStyle.HeaderSize)
         lblCount.Text = lblCount.Tag & " Mensajes listos para enviar"
         lblCount.Visible = (UsrListView1.Items.Count > 0)
@@ -653,6 +653,7 @@ Public Class ctrBandejaSalida
                             ' so the user is not asked again every interval.
                             If _EsEnvioAutomatico Then
                                 CambiarEstadoEnvioAutomatico()
+                                _EsEnvioAutomatico = False
                                 MsgBox("Se va a proceder a desactivar el envío automático de la Bandeja de Salida.", MsgBoxStyle.Information)
 
                             End If
@@ -696,7 +697,8 @@ Public Class ctrBandejaSalida
                     End If
 
                 End If
-                _sms.Stopping = True
+                _cancelarEnvio = True
+                If Not _sms Is Nothing Then _sms.Stopping = True
                 If Not _smsM Is Nothing Then _smsM.Stopping = True
             Catch
             End Try
@@ -730,6 +732,8 @@ Public Class ctrBandejaSalida
     Private Sub enviarSMSBandejaSalida(Optional ByVal ByLote As Boolean = False, Optional ByVal Fallidos As Boolean = False)
 
         RaiseEvent ProcesandoEnvio(True)
+        _cancelarEnvio = False
+        _smsM.Stopping = False
         ' The send uses BBDDEnvio. The LastSend update also checks that the database can be
         ' written, and any error stops the send before anything goes out.
         garverix.Conexiones.BBDDEnvio.Cerrar()
@@ -737,21 +741,24 @@ Public Class ctrBandejaSalida
         bbdd.consulta("update configuracion set valor='" & Now & "' where clave='LastSend'")
         If bbdd.ErrorMensajes.HayError Then
             MsgBox("Error de comprobación." & vbCrLf & "No es posible enviar los mensajes. Verifique que el acceso a la Base de Satos es correcto." & vbCrLf & "Error: " & bbdd.ErrorMensajes.mensaje, MsgBoxStyle.OkOnly, ApplicationName)
+            RaiseEvent ProcesandoEnvio(False)
             Exit Sub
         End If
         ' There is one pass per account and sender pair, with the oldest pair first by its lowest
         ' id.
         Dim ds As DataSet = bbdd.consulta("Select idcuenta,remitente  FROM BandejaSalida Group By idcuenta,remitente Order By min(idBandejaSalida)")
         If ds Is Nothing Then
+            RaiseEvent ProcesandoEnvio(False)
             Exit Sub
         End If
 
         For Each row As DataRow In ds.Tables(0).Rows
             If ByLote Then
-                EnviarSMSBandejaSalidaPorCuentasRemitentePorLote(row(0), row(1), Fallidos)
+                EnviarSMSBandejaSalidaPorCuentasRemitentePorLote(row(0), row(1).ToString(), Fallidos)
             Else
-                EnviarSMSBandejaSalidaPorCuentasRemitente(row(0), row(1), Fallidos)
+                EnviarSMSBandejaSalidaPorCuentasRemitente(row(0), row(1).ToString(), Fallidos)
             End If
+            If _cancelarEnvio Then Exit For
         Next
         ds = Nothing
         bbdd = Nothing
@@ -1101,7 +1108,7 @@ Public Class ctrBandejaSalida
             ' decide whether to offer turning automatic sending off.
             btnEstadoEnvio.ImageIndex = 0
 
-            lblEstadoEnvio.Text = "Envío Automático de SMS Activado cada " & tmOut.Interval / 1000 & " sg."
+            lblEstadoEnvio.Text = "Envío Automático de SMS Activado cada " & intervalo / 1000 & " sg."
             ToolTip1.SetToolTip(btnEstadoEnvio, "Desactivar Envío Automático de SMS")
             ' Tag False means automatic sending is on. timerLoad_Tick only offers to send when Tag
             ' is True.
@@ -1171,11 +1178,7 @@ Public Class ctrBandejaSalida
         If UsrListView1.Items.Count > 0 AndAlso btnEstadoEnvio.Tag Then
             If MsgBox("Dispone de " & lblCount.Tag & " mensajes en la bandeja de salida." & vbCrLf _
                          & "¿Desea enviarlos ahora?", MsgBoxStyle.YesNo, ApplicationName) = MsgBoxResult.Yes Then
-                RaiseEvent ProcesandoEnvio(True)
-
                 btnSend_Click(Nothing, Nothing)
-
-                RaiseEvent ProcesandoEnvio(False)
 
             Else
                 If btnEstadoEnvio.Tag = False Then

@@ -206,6 +206,20 @@ Public Class GatewayTests
             End Sub)
     End Sub
 
+    ''' <summary>The outbox send as its button runs it, with a row that has no sender.</summary>
+    <Fact>
+    Public Sub BandejaSalida_RemitenteNuloNoParaElEnvio()
+        ConBaseDatos(
+            Sub()
+                Dim c = NuevaCuenta("prueba", "clave1", srv.Host)
+                Encolar(c, "600000001", "Hola")
+                Conexiones.BBDD.consulta("update BandejaSalida set Remitente=null")
+                Using b As New ctrBandejaSalida
+                    b.GetType().GetMethod("enviarSMSBandejaSalida", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(b, {False, False})
+                End Using
+            End Sub)
+    End Sub
+
     ''' <summary>A reply that is not XML: nothing moves and the message is marked for retry.</summary>
     <Fact>
     Public Sub RespuestaRota_ReintentoYSinAutenticar()
