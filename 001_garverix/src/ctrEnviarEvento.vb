@@ -60,7 +60,10 @@ Public Class ctrEnviarEvento
         If Selected And Not ComboBoxEdit Then
             bkBrush = New SolidBrush(Colores.color1)
             g.FillRectangle(bkBrush, rect)
-            g.DrawRectangle(New Pen(Colores.color2), rect)
+            bkBrush.Dispose()
+            Using borderPen As New Pen(Colores.color2)
+                g.DrawRectangle(borderPen, rect)
+            End Using
         Else
             bkBrush = Brushes.White
             g.FillRectangle(bkBrush, e.Bounds)
@@ -91,6 +94,7 @@ Public Class ctrEnviarEvento
         End If
 
         g.FillRectangle(myBrush, x - 20, y + 2, 10, 10)
+        myBrush.Dispose()
 
         g.DrawString(valor, CType(sender, ComboBox).Font, Brushes.Black, x, y)
     End Sub
