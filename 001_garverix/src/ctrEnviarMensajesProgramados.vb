@@ -56,15 +56,18 @@ Public Class ctrEnviarMensajesProgramados
 
         RaiseEvent EstamosEnviandoTareasProgramadas(True)
 
-        Dim TareasProgramdas As New TareasProgramadas(True)
+        Try
+            Dim TareasProgramdas As New TareasProgramadas(True)
 
 
-        For Each Tarea As TareaProgramada.TareaProgramada In TareasProgramdas
-            EnviarTareaProgramda(Tarea)
-        Next
-        RaiseEvent EstamosEnviandoTareasProgramadas(False)
+            For Each Tarea As TareaProgramada.TareaProgramada In TareasProgramdas
+                EnviarTareaProgramda(Tarea)
+            Next
+        Finally
+            RaiseEvent EstamosEnviandoTareasProgramadas(False)
 
-        Me.Enabled = True
+            Me.Enabled = True
+        End Try
         Exit Sub
     End Sub
     Private Sub EnviarTareaProgramda(ByVal tarea As TareaProgramada.TareaProgramada)
@@ -255,6 +258,7 @@ Public Class ctrEnviarMensajesProgramados
         msg = msg.Replace("$etiquetas", "")
         msg = msg.Replace("$notas", "")
         msg = msg.Replace("$sexo", "")
+        msg = msg.Replace("$tts", "")
         Return msg.Trim
     End Function
 End Class

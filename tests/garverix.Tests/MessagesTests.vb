@@ -225,6 +225,7 @@ Public Class MessagesTests
             disparo.Tick()
             Assert.Equal({"Hola estimada Ana", "Hola estimado Juan", "Hola cliente Alex"},
                          Textos("select mensaje from BandejaSalida where destinatario like '00346000000%' order by destinatario"))
+            Assert.Equal({"Hola"}, Textos("select mensaje from BandejaSalida where destinatario='0034699999999'"))
             Assert.Equal(4, Filas("select * from BandejaSalida where remitente='MelbetoSMS' and idcuenta=" & idCuenta).Count)
             Assert.Equal(Format(Now, "HH:mm"), Format(New TareaProgramada.TareaProgramada(idTarea).DR("ultimatarea"), "HH:mm"))
             ' The run is recorded as done, so the next tick queues nothing again.
