@@ -44,7 +44,7 @@ Public Class ctrEnvioMultimedia
             Me.btnOpen.Tag = OpenFileDialog1.FileName
             Agregar_Multimedia(OpenFileDialog1.FileName, Me.txtTitulo.Text)
             Try
-                Me.AxWindowsMediaPlayer1.Visible = True
+                If Not _isQuickTime AndAlso tipo <> clsUpLoadMultimedia.eTipoMultimedia.Juego Then Me.AxWindowsMediaPlayer1.Visible = True
             Catch ex As Exception
 
             End Try
@@ -86,11 +86,15 @@ Public Class ctrEnvioMultimedia
 
         Select Case tipo
             Case clsUpLoadMultimedia.eTipoMultimedia.Foto
-                Dim foto As Bitmap = New Bitmap(filename)
-                ' Height is written before width. The bitmap is disposed at once so GDI+ releases
-                ' its hold on the file.
-                info = String.Format(" ({0}, {1} px)", foto.Height, foto.Width)
-                foto.Dispose()
+                Try
+                    Dim foto As Bitmap = New Bitmap(filename)
+                    ' Height is written before width. The bitmap is disposed at once so GDI+ releases
+                    ' its hold on the file.
+                    info = String.Format(" ({0}, {1} px)", foto.Height, foto.Width)
+                    foto.Dispose()
+                Catch ex As ArgumentException
+                    info = ""
+                End Try
                 Me.AxWindowsMediaPlayer1.uiMode = "None"
                 Me.AxWindowsMediaPlayer1.URL = filename
             Case clsUpLoadMultimedia.eTipoMultimedia.Audio
@@ -116,7 +120,9 @@ Public Class ctrEnvioMultimedia
         ' btnOpen.Tag holds the path of the chosen file. MenuItem1 passes it on to
         ' frmViewMultimedia, and vaciar resets it to "".
         Me.btnOpen.Tag = filename
-        Me.AxWindowsMediaPlayer1.Visible = True
+        If Not _isQuickTime AndAlso tipo <> clsUpLoadMultimedia.eTipoMultimedia.Juego Then
+            Me.AxWindowsMediaPlayer1.Visible = True
+        End If
         ' Redraws the type icon for the new tipo.
         Panel1.Refresh()
 
@@ -140,11 +146,11 @@ Public Class ctrEnvioMultimedia
             Case Is < 1024
                 size = "1 Kb"
             Case Is < 1024 * 1024
-                ' Adds 0.5 before CInt to round to the nearest unit. For example, 1536 bytes gives
-                ' 1.5 + 0.5 = 2.0, shown as "2 Kb".
-                size = CStr(CInt(tmp / 1024 + 0.5)) & " Kb"
+                ' CInt rounds to the nearest unit. For example, 1536 bytes gives
+                ' 1.5, shown as "2 Kb".
+                size = CStr(CInt(tmp / 1024)) & " Kb"
             Case Is < 1024 * 1024 * 1024
-                size = CStr(CInt(tmp / 1024 / 1024 + 0.5)) & " Mb"
+                size = CStr(CInt(tmp / 1024 / 1024)) & " Mb"
         End Select
 
         Return size
@@ -167,6 +173,7 @@ Public Class ctrEnvioMultimedia
         Dim view As New frmViewMultimedia
         view.Tag = btnOpen.Tag
         view.ShowDialog()
+        view.Dispose()
     End Sub
 
     Public Sub repaint()
@@ -184,6 +191,7 @@ Public Class ctrEnvioMultimedia
         AddHandler web.CapturaWebCam, AddressOf getImage
         web.ShowDialog()
         RemoveHandler web.CapturaWebCam, AddressOf getImage
+        web.Dispose()
     End Sub
 
     Private Sub getImage(ByVal img As Image)
