@@ -875,12 +875,12 @@ Public Class ctrEnvioSMS
                     End If
                 Else
                     movil = a(a.Length - 1).Trim.Replace(">", "")
-
+                    nombre = ""
                     For ii As Integer = 0 To a.Length - 2
-                        nombre = "<" & a(ii)
+                        nombre = nombre & "<" & a(ii)
                     Next
                     If Not contacto.EndsWith("<") Then
-                        nombre = nombre.Substring(2)
+                        nombre = nombre.Substring(1).Trim
 
                     End If
 
@@ -1101,6 +1101,7 @@ Public Class ctrEnvioSMS
             If Not _enviarEnSilencio Then
                 LOG.log.newLog(log.clsLogsEvent.eModoLog.viewapp Or log.clsLogsEvent.eModoLog.savefile, clsLogsEvent.eTipoLog._Warning, "Especifique lo/s destinatario/s del mensaje/s.", Nothing)
             End If
+            Me.Parent.Cursor = Cursors.Default
             Exit Sub
         End If
 
@@ -1412,8 +1413,8 @@ Public Class ctrEnvioSMS
         Return SustituirTextoContacto.Trim
     End Function
     ''' <summary>
-    ''' This is used when no contact row exists, and every listed token is removed. "$sexo" is in
-    ''' the list but "$tts" is not, so "$tts" stays in the text.
+    ''' This is used when no contact row exists, and every listed token, "$tts" included, is
+    ''' removed.
     ''' </summary>
     Private Function SustituirTextoContacto(ByVal mensaje As String) As String
         Dim r As String
@@ -1446,6 +1447,8 @@ Public Class ctrEnvioSMS
         SustituirTextoContacto = SustituirTextoContacto.Replace(r, "")
 
         r = "$sexo"
+        SustituirTextoContacto = SustituirTextoContacto.Replace(r, "")
+        r = "$tts"
         SustituirTextoContacto = SustituirTextoContacto.Replace(r, "")
 
         r = "$cp"
@@ -1586,9 +1589,7 @@ Public Class ctrEnvioSMS
             If Not _enviarEnSilencio Then
                 MsgBox("Seleccione un objeto Multimedia para enviar.", MsgBoxStyle.Exclamation, ApplicationName)
             End If
-            If Not _enviarEnSilencio Then
-                Exit Sub
-            End If
+            Exit Sub
         Else
 
             Dim SU As New clsUpLoadMultimedia()
@@ -1608,7 +1609,9 @@ Public Class ctrEnvioSMS
                     ' The size is in kilobytes: Length / 1024, rounded to a whole number. For
                     ' example, 1,536,000 bytes give 1500. If the file cannot be opened, kbframe
                     ' stays 0 and both limit checks are skipped.
-                    kbframe = (System.IO.File.OpenRead(CStr(CtrEnvioMultimedia1.btnOpen.Tag)).Length / 1024)
+                    Using fs As System.IO.FileStream = System.IO.File.OpenRead(CStr(CtrEnvioMultimedia1.btnOpen.Tag))
+                        kbframe = (fs.Length / 1024)
+                    End Using
                 Catch ex As Exception
 
                 End Try
@@ -1707,12 +1710,13 @@ Public Class ctrEnvioSMS
                     Application.DoEvents()
 
                     ' fallo is True, so Case fallo is the upload error. Nothing has been queued
-                    ' yet, and the loop stops.
+                    ' yet, and the send stops.
                     Select Case sr.HayError
                         Case fallo
 
                             MsgBox("Error al enviar el fichero Multimedia, consulte el log para más detalles.", MsgBoxStyle.Critical, ApplicationName)
-                            Exit For
+                            Me.Cursor = Cursors.Default
+                            Exit Sub
                         Case False
 
                             Dim newrw As DataRow = DaSa.Tables(0).NewRow()
@@ -2066,11 +2070,13 @@ Public Class ctrEnvioSMS
 
         'Draw the blank rectangles
 
-        e.Graphics.FillRectangle(New SolidBrush(Me.BackColor), recMainTabRow)
+        Using backBrush As New SolidBrush(Me.BackColor)
+            e.Graphics.FillRectangle(backBrush, recMainTabRow)
 
-        e.Graphics.FillRectangle(New SolidBrush(Me.BackColor), recRahtTopBlank)
+            e.Graphics.FillRectangle(backBrush, recRahtTopBlank)
 
-        e.Graphics.FillRectangle(New SolidBrush(Me.BackColor), recLeftTopBlank)
+            e.Graphics.FillRectangle(backBrush, recLeftTopBlank)
+        End Using
 
     End Sub
     ''' <summary>
@@ -2481,6 +2487,7 @@ Public Class ctrEnvioSMS
         If SolicitarAcceso() Then
             Dim f As New frmTareaProgramada
             f.ShowDialog()
+            f.Dispose()
         End If
     End Sub
 
@@ -2490,6 +2497,7 @@ Public Class ctrEnvioSMS
             ' The same form with EsEvento set creates an event instead of a scheduled task.
             f.EsEvento = True
             f.ShowDialog()
+            f.Dispose()
         End If
     End Sub
 
