@@ -124,6 +124,7 @@ Public Class ctrEnvioTexto
             ' away.
             txtMensaje.Text = TextoDefecto
             txtMensaje.ForeColor = Color.DarkGray
+            MenuItem11.Enabled = False
         End If
     End Sub
 
@@ -209,6 +210,7 @@ Public Class ctrEnvioTexto
         ' Messages picked in this dialog replace the whole text through agregarTexto, unlike the
         ' combo, which appends.
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub agregarTexto(ByVal texto As String)
@@ -233,7 +235,10 @@ Public Class ctrEnvioTexto
         If isSelected And Not isCombo Then
             backBrush = New SolidBrush(colores.color1)
             g.FillRectangle(backBrush, rc)
-            g.DrawRectangle(New Pen(colores.color2), rc)
+            Using p As New Pen(colores.color2)
+                g.DrawRectangle(p, rc)
+            End Using
+            backBrush.Dispose()
         Else
             backBrush = Brushes.White
             g.FillRectangle(backBrush, e.Bounds)
@@ -254,6 +259,7 @@ Public Class ctrEnvioTexto
         Dim c As Color = color.FromName(clr)
         Dim s As New SolidBrush(c)
         g.FillRectangle(s, x - 20, y + 2, 10, 10)
+        s.Dispose()
         g.DrawImage(My.Resources.page_text, e.Bounds.Left, e.Bounds.Top, 16, 16)
         g.DrawString(clr, cmbPredefinidos.Font, Brushes.Black, x, y)
     End Sub
