@@ -53,9 +53,12 @@ Public Class ctrImportarMensajesAutomaticos
         End If
         Me.Enabled = False
         RaiseEvent EstamosEnviadoImportacionAutomatica(True)
-        loadFile()
-        RaiseEvent EstamosEnviadoImportacionAutomatica(False)
-        Me.Enabled = True
+        Try
+            loadFile()
+        Finally
+            RaiseEvent EstamosEnviadoImportacionAutomatica(False)
+            Me.Enabled = True
+        End Try
     End Sub
     Private Sub loadFile()
         Dim tdelim As String
@@ -75,7 +78,7 @@ Public Class ctrImportarMensajesAutomaticos
             Exit Sub
         End If
         Try
-            Dim reader As New StreamReader(File.OpenRead(filestr), System.Text.Encoding.Default)
+            Dim reader As New StreamReader(New FileStream(filestr, FileMode.Open, FileAccess.Read, FileShare.None, 4096, FileOptions.DeleteOnClose), System.Text.Encoding.Default)
             body = reader.ReadToEnd()
             reader.Close()
             body = body.Replace(vbCr, "")
