@@ -7,6 +7,10 @@ Partial Class ctrPublicidad
             If Not (components Is Nothing) Then
                 components.Dispose()
             End If
+            If Not (Timer1 Is Nothing) Then
+                Timer1.Stop()
+                Timer1.Dispose()
+            End If
         End If
         MyBase.Dispose(disposing)
     End Sub
