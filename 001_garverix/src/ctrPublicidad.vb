@@ -45,7 +45,9 @@ Public Class ctrPublicidad
         prerequitos = Nothing
 
         ds = New DataSet
-        ds.ReadXml(Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream(Reflection.Assembly.GetExecutingAssembly.GetName.Name & ".publi.xml"))
+        Using publiStream As System.IO.Stream = Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream(Reflection.Assembly.GetExecutingAssembly.GetName.Name & ".publi.xml")
+            ds.ReadXml(publiStream)
+        End Using
         Timer1.Enabled = True
 
         Dim thrd As New ThreadCarga
@@ -55,16 +57,21 @@ Public Class ctrPublicidad
     End Sub
 
     Private Sub cargarThread(ByVal sBuffer3 As System.Xml.XmlValidatingReader)
-        ds = New DataSet
+        Dim dsNuevo As New DataSet
         Try
-            ds.ReadXml(sBuffer3)
-            If ds.Tables(0).Rows.Count > 0 Then
-                Timer1.Enabled = True
+            dsNuevo.ReadXml(sBuffer3)
+            If dsNuevo.Tables.Count > 0 AndAlso dsNuevo.Tables(0).Rows.Count > 0 Then
+                Me.BeginInvoke(New Action(Of DataSet)(AddressOf AplicarDatos), dsNuevo)
             End If
         Catch ex As Exception
-
+            System.Diagnostics.Debug.WriteLine(ex.ToString())
         End Try
 
+    End Sub
+
+    Private Sub AplicarDatos(ByVal dsNuevo As DataSet)
+        ds = dsNuevo
+        Timer1.Enabled = True
     End Sub
 
     Private Sub Reload()
