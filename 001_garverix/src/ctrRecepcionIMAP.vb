@@ -155,6 +155,8 @@ Public Class ctrRecepcionIMAP
                     If resultado <> "" And resultado.StartsWith("*") Then
                         If resultado.ToLower.EndsWith("recent") Then
                             imap_NuevosMensajes()
+                        ElseIf resultado.ToUpper.EndsWith(" EXPUNGE") Then
+                            _IDMSG.Clear()
                         ElseIf resultado.ToUpper.Contains("FETCH (FLAGS (") Then
                             ' Deleted is tested before Seen because a deleted message can also
                             ' carry \Seen, and deletion must win.
@@ -262,10 +264,10 @@ Public Class ctrRecepcionIMAP
 
 
                                         ' UIDs still in _NOLEIDOS were stored as unread on
-                                        ' arrival, so nothing is updated. Exit Sub also leaves the
-                                        ' rest of this block's lines unprocessed.
+                                        ' arrival, so nothing is updated and the next line of this
+                                        ' block is parsed.
                                         If _NOLEIDOS.ContainsKey(intuid) Then
-                                            Exit Sub
+                                            Continue For
                                         End If
 
 
@@ -484,6 +486,8 @@ Public Class ctrRecepcionIMAP
                     b = True
 
 
+                ElseIf resultado.ToUpper.EndsWith(" EXPUNGE") Then
+                    _IDMSG.Clear()
                 ElseIf resultado.ToUpper.Contains("FETCH (FLAGS (") Then
 
 
@@ -605,7 +609,7 @@ Public Class ctrRecepcionIMAP
                                     End If
 
                                     If _NOLEIDOS.ContainsKey(intuid) Then
-                                        Exit Sub
+                                        Continue For
                                     End If
 
 
