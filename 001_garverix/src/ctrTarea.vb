@@ -136,14 +136,14 @@ Public Class ctrTarea
     End Property
 
     ''' <summary>
-    ''' Going through a dd/MM/yyyy string drops the time of day.
+    ''' Only the date part is kept; the time of day is dropped.
     ''' </summary>
     Public Property p_UnaSolaVez_Fecha() As Date
         Get
-            p_UnaSolaVez_Fecha = Format(mvFecha.SelectionStart, "dd/MM/yyyy")
+            p_UnaSolaVez_Fecha = mvFecha.SelectionStart.Date
         End Get
         Set(ByVal Value As Date)
-            mvFecha.SelectionStart = Format(Value, "dd/MM/yyyy")
+            mvFecha.SelectionStart = Value.Date
         End Set
     End Property
 
@@ -201,7 +201,11 @@ Public Class ctrTarea
             p_Mensual_Es_Dia = RadioButton1.Checked
         End Get
         Set(ByVal Value As Boolean)
-            RadioButton1.Checked = Value
+            If Value Then
+                RadioButton1.Checked = True
+            Else
+                RadioButton2.Checked = True
+            End If
         End Set
     End Property
 
@@ -264,11 +268,11 @@ Public Class ctrTarea
     Public Property p_Fecha_Ini() As Date
         Get
             Dim r As Date
-            r = Format(dpFechaIni.Value, "dd/MM/yyyy")
+            r = dpFechaIni.Value.Date
             p_Fecha_Ini = r
         End Get
         Set(ByVal Value As Date)
-            dpFechaIni.Value = Format(Value, "dd/MM/yyyy")
+            dpFechaIni.Value = Value.Date
         End Set
     End Property
 
@@ -292,9 +296,9 @@ Public Class ctrTarea
         Get
             Dim r As Date
             If CheckBox1.Checked Then
-                r = Format(dpFechaFin.Value, "dd/MM/yyyy")
+                r = dpFechaFin.Value.Date
             Else
-                r = Format(dpFechaFin.MaxDate, "dd/MM/yyyy")
+                r = dpFechaFin.MaxDate.Date
             End If
             p_Fecha_Fin = r
         End Get
@@ -304,7 +308,7 @@ Public Class ctrTarea
                 CheckBox1.Checked = False
             Else
                 CheckBox1.Checked = True
-                dpFechaFin.Value = Format(Value, "dd/MM/yyyy")
+                dpFechaFin.Value = Value.Date
             End If
         End Set
     End Property
