@@ -334,7 +334,10 @@ Public Class ctrViewCuenta
     If (IsItemSelected And Not IsComboBoxEdit) Then
       BackColorBrush = New SolidBrush(Colores.color1)
       G.FillRectangle(BackColorBrush, r1)
-      G.DrawRectangle(New Pen(Colores.color2), r1)
+      BackColorBrush.Dispose()
+      Using BorderPen As New Pen(Colores.color2)
+        G.DrawRectangle(BorderPen, r1)
+      End Using
     Else
       BackColorBrush = Brushes.White
       G.FillRectangle(BackColorBrush, e.Bounds)
@@ -368,6 +371,7 @@ Public Class ctrViewCuenta
     End If
 
     G.FillRectangle(MyBrush, i1 - 20, i2 + 2, 10, 10)
+    MyBrush.Dispose()
     G.DrawString(Texto, cmbCuentas.Font, Brushes.Black, i1, i2)
   End Sub
   Private Sub cmbCuentas_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbCuentas.SelectedIndexChanged
