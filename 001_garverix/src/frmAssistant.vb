@@ -245,6 +245,7 @@ Public Class frmAssistant
         If Me.OpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
             Dim filebd As String = Me.OpenFileDialog1.FileName
             If IO.File.Exists(filebd) Then
+                Dim pathAnterior As String = cfg.read(clsConfig.TipoConfig.usuario, "pathdb")
                 cfg.write(clsConfig.TipoConfig.usuario, "pathdb", filebd)
                 Me.Label2.Text = "La base de datos usada es la siguiente: " & vbNewLine & _
                     cfg.read(clsConfig.TipoConfig.usuario, "pathdb") & vbNewLine & _
@@ -273,6 +274,13 @@ Public Class frmAssistant
                                    MsgBoxStyle.OkOnly, ApplicationName)
                             Me.btnCambiarBBDD.Tag = False
                     End Select
+                End If
+
+                If Not CBool(Me.btnCambiarBBDD.Tag) Then
+                    cfg.write(clsConfig.TipoConfig.usuario, "pathdb", pathAnterior)
+                    Me.Label2.Text = "La base de datos usada es la siguiente: " & vbNewLine & _
+                        cfg.read(clsConfig.TipoConfig.usuario, "pathdb") & vbNewLine & _
+                        "si desea modificar su ubcación pulse el botón 'Cambiar'"
                 End If
 
             End If
