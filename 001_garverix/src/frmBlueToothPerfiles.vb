@@ -79,8 +79,9 @@ Public Class frmBlueToothPerfiles
                     End If
                 Else
 
-                    ' A profile that fails to load gets only one extra column, so its row has no
-                    ' port column at index 2.
+                    ' A profile that fails to load gets empty description and port columns, so its
+                    ' row still has a port column at index 2.
+                    .SubItems.Add("")
                     .SubItems.Add("")
                 End If
 
@@ -133,8 +134,8 @@ Public Class frmBlueToothPerfiles
     End Sub
 
     ''' <summary>
-    ''' In selection mode, activating a row saves the selected row's port under "nombreperfil"
-    ''' rather than "movilperfil", then closes with OK. Otherwise it opens the editor.
+    ''' In selection mode, activating a row saves the selected row's port under "movilpuerto" and
+    ''' its name under "movilperfil", then closes with OK. Otherwise it opens the editor.
     ''' </summary>
     Private Sub UsrListView1_Activo(ByVal lt As System.Windows.Forms.ListViewItem) Handles UsrListView1.Activo
         If _Seleccionar = True Then
@@ -142,7 +143,7 @@ Public Class frmBlueToothPerfiles
 
             With New Conexiones.clsConfig
                 .write(clsConfig.TipoConfig.usuario, "movilpuerto", UsrListView1.SelectedItems(0).SubItems(2).Text.ToUpper)
-                .write(clsConfig.TipoConfig.usuario, "nombreperfil", UsrListView1.SelectedItems(0).Text)
+                .write(clsConfig.TipoConfig.usuario, "movilperfil", UsrListView1.SelectedItems(0).Text)
             End With
             Me.DialogResult = System.Windows.Forms.DialogResult.OK
             Me.Close()
