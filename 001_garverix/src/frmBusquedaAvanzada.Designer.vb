@@ -167,7 +167,7 @@ Partial Class frmBusquedaAvanzada
         Me.txtEmpresa.Location = New System.Drawing.Point(84, 148)
         Me.txtEmpresa.MaxLength = 50
         Me.txtEmpresa.Name = "txtEmpresa"
-        Me.txtEmpresa.Size = New System.Drawing.Size(13, 20)
+        Me.txtEmpresa.Size = New System.Drawing.Size(185, 20)
         Me.txtEmpresa.TabIndex = 15
         '
         'Label22
