@@ -221,11 +221,11 @@ Public Class frmBusquedaAvanzada
 #End Region
 #Region "Fechas"
         If dtpFNacMin.Enabled And dtpFNacMax.Enabled Then
-            ' The upper date is moved one day later because BETWEEN is inclusive, so contacts born
+            ' The upper date is moved one day later and left out of the range, so contacts born
             ' on the chosen last day still match even if the stored value has a time of day. The
             ' dates are written month first inside # marks, which is how the query text reads date
             ' literals.
-            queryFN = "(FECHANACIMIENTO BETWEEN #" & Format(dtpFNacMin.Value, "MM/dd/yyyy") & "# AND #" & Format(dtpFNacMax.Value.AddDays(1), "MM/dd/yyyy") & "#)"
+            queryFN = "(FECHANACIMIENTO >=#" & Format(dtpFNacMin.Value, "MM/dd/yyyy") & "# AND FECHANACIMIENTO <#" & Format(dtpFNacMax.Value.AddDays(1), "MM/dd/yyyy") & "#)"
         ElseIf dtpFNacMin.Enabled Then
             queryFN = "(FECHANACIMIENTO >=#" & Format(dtpFNacMin.Value, "MM/dd/yyyy") & "#)"
         ElseIf dtpFNacMax.Enabled Then
