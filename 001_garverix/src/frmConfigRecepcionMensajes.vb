@@ -194,6 +194,7 @@ Public Class frmConfigRecepcionMensajes
 
 
         Dim cta As New Cuentas
+        Dim cuentaAnterior As Cuenta = cta.CuentaImap
         If Me.chkActivar.Checked Then
             If cuentaSel Is Nothing Then
                 ' Receiving switched on with no account chosen is treated like switching it off.
@@ -248,21 +249,24 @@ Public Class frmConfigRecepcionMensajes
                         MsgBox("Conexión al servidor correcta.", MsgBoxStyle.Information)
                     End If
                 ElseIf rauth.Estado = clsReceiverSMS.EstadoAuth.ImposibleConectar Then
-                    ' Declining returns without calling cuentaSel.update, but SetCuentaImap has
-                    ' already run above. Accepting falls through to the save step.
+                    ' Declining returns without calling cuentaSel.update and puts back the
+                    ' receiving account that was active before. Accepting falls through to the save step.
                     If MsgBox("no hemos podido conectar con el servidor." & vbNewLine & vbNewLine & "¿Desea crear la cuenta de todas formas?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.Critical) <> MsgBoxResult.Yes Then
+                        If cuentaAnterior Is Nothing Then cta.ClearCuentaImap() Else cta.SetCuentaImap(CLng(cuentaAnterior.DR("idCuenta")))
                         Me.imap = Nothing
                         Me.Cursor = Cursors.Default
                         Exit Sub
                     End If
                 ElseIf rauth.Estado = clsReceiverSMS.EstadoAuth.NoAutentificado Then
                     If MsgBox("Los datos introducidos no son correctos, no se puede autentificar en el servidor." & vbNewLine & vbNewLine & "¿Desea crear la cuenta de todas formas?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.Critical) <> MsgBoxResult.Yes Then
+                        If cuentaAnterior Is Nothing Then cta.ClearCuentaImap() Else cta.SetCuentaImap(CLng(cuentaAnterior.DR("idCuenta")))
                         Me.imap = Nothing
                         Me.Cursor = Cursors.Default
                         Exit Sub
                     End If
                 Else
                     If MsgBox("no hemos podido conectar con el servidor." & vbNewLine & vbNewLine & "Error:" & rauth.excepcion.Message & vbNewLine & vbNewLine & "¿Desea crear la cuenta de todas formas?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.Critical) <> MsgBoxResult.Yes Then
+                        If cuentaAnterior Is Nothing Then cta.ClearCuentaImap() Else cta.SetCuentaImap(CLng(cuentaAnterior.DR("idCuenta")))
                         Me.imap = Nothing
                         Me.Cursor = Cursors.Default
                         Exit Sub
@@ -433,11 +437,12 @@ Public Class frmConfigRecepcionMensajes
             e.Graphics.FillPath(objPathGradientBrush, oCurverPath)
 
 
+            brshText.Dispose()
             brshText = New SolidBrush(txtColor)
 
-            ' DateDiff by Day counts calendar-day boundaries, not 24-hour spans. A message at
-            ' 23:50 seen at 00:10 gives -1, "Ayer". Future dates fall through to the full date.
-            Dim d As Long = DateDiff(DateInterval.Day, Now(), CType(c.Fecha, Date))
+            ' Dates are compared without their time, so a message at 23:50 seen at 00:10 gives -1,
+            ' "Ayer". Future dates fall through to the full date.
+            Dim d As Long = DateDiff(DateInterval.Day, Now().Date, CType(c.Fecha, Date).Date)
             If d = 0 Then
                 txt &= "Hoy a las " & Format(CType(c.Fecha, Date), "HH:mm")
 
@@ -453,16 +458,22 @@ Public Class frmConfigRecepcionMensajes
             End If
 
             If (e.State And DrawItemState.Selected) = DrawItemState.Selected Then
-                e.Graphics.DrawString(txt, New Font(e.Font.FontFamily, 11, FontStyle.Bold, GraphicsUnit.Pixel), Brushes.DarkGray, New RectangleF(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+                Using fntCabecera As New Font(e.Font.FontFamily, 11, FontStyle.Bold, GraphicsUnit.Pixel)
+                    e.Graphics.DrawString(txt, fntCabecera, Brushes.DarkGray, New RectangleF(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+                End Using
 
             Else
-                e.Graphics.DrawString(txt, New Font(e.Font.FontFamily, 10, FontStyle.Italic, GraphicsUnit.Pixel), Brushes.DarkGray, New RectangleF(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+                Using fntCabecera As New Font(e.Font.FontFamily, 10, FontStyle.Italic, GraphicsUnit.Pixel)
+                    e.Graphics.DrawString(txt, fntCabecera, Brushes.DarkGray, New RectangleF(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+                End Using
 
             End If
 
             ' Text is drawn at _SizeFuente in pixels, the same unit NumericUpDown1_ValueChanged
             ' gives the ListBox font. MeasureItem's height then matches what is drawn.
-            e.Graphics.DrawString(c.Texto, New Font(e.Font.FontFamily, Me._SizeFuente, FontStyle.Regular, GraphicsUnit.Pixel), Brushes.DarkBlue, New RectangleF(rect.X + 5, rect.Y + 5, rect.Width - 10, rect.Height))
+            Using fntTexto As New Font(e.Font.FontFamily, Me._SizeFuente, FontStyle.Regular, GraphicsUnit.Pixel)
+                e.Graphics.DrawString(c.Texto, fntTexto, Brushes.DarkBlue, New RectangleF(rect.X + 5, rect.Y + 5, rect.Width - 10, rect.Height))
+            End Using
 
             '--- iconos
             Select Case c.Tipo
@@ -476,6 +487,13 @@ Public Class frmConfigRecepcionMensajes
                         e.Graphics.DrawImage(My.Resources.back, New Rectangle(e.Bounds.Width - 18, e.Bounds.Y, 16, 16))
                     End If
             End Select
+
+            brshText.Dispose()
+            backbrsh.Dispose()
+            objPathGradientBrush.Dispose()
+            oCurverPath.Dispose()
+            oBackroundShadowPath.Dispose()
+            oBackGroundPath.Dispose()
 
             e.DrawFocusRectangle()
 
