@@ -42,9 +42,8 @@ Public Class frmContactos
         Me.UsrListView1.ForeColor = Template.Colores.Texto1a
 
         Control.CheckForIllegalCrossThreadCalls = False
-        ' Contacts load on another thread while Load builds the list menu.
-        Dim thCargaTemplate As New Thread(AddressOf CargarContactos)
-        thCargaTemplate.Start()
+        ' Contacts load on the UI thread once Load, which builds the list menu, has returned.
+        Me.BeginInvoke(New MethodInvoker(AddressOf CargarContactos))
 
 
         Try
@@ -70,6 +69,10 @@ Public Class frmContactos
         'Activar botÓn de contactos móvil
         Me.btnContactosMovil.Enabled = RS232.AT_MOBILE_PERSISTENT.AT_MOBILE.IsConnectToMovil
         AddHandler RS232.AT_MOBILE_PERSISTENT.AT_MOBILE.EstadoAbierto, AddressOf ContactdoSerialPort
+    End Sub
+
+    Private Sub frmContactos_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+        RemoveHandler RS232.AT_MOBILE_PERSISTENT.AT_MOBILE.EstadoAbierto, AddressOf ContactdoSerialPort
     End Sub
 
     ''' <summary>
@@ -111,7 +114,11 @@ Public Class frmContactos
         If _idListaSeleccionada > 0 Then sql = "SELECT Contactos.* ,( select count(idcontacto) from Rel_ListaContactos_Contactos where IdListaContactos=" & _idListaSeleccionada & " and idcontacto=contactos.idcontacto) as seleccionar FROM Contactos"
 
         ds = Conexiones.BBDD.consulta(sql & strWhere & " Order By nombre")
-        If ds Is Nothing Then Exit Sub
+        If ds Is Nothing Then
+            UsrListView1.EndUpdate()
+            Me.Cursor = Cursors.Default
+            Exit Sub
+        End If
 
         Dim dr As DataRow
         For Each dr In ds.Tables(0).Rows
@@ -253,6 +260,7 @@ Public Class frmContactos
     Private Sub btnContactosMovil_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnContactosMovil.Click
         Dim f As New frmSelectContactMobile
         f.ShowDialog()
+        f.Dispose()
     End Sub
 
     Private Sub MenuSendToMovilSM_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSendToMovilSM.Click
