@@ -230,8 +230,9 @@ Public Class frmConversacion
             e.Graphics.FillPath(pgbr, myBrush)
 
 
+            BrushText.Dispose()
             BrushText = New SolidBrush(TextColor)
-            FechaRegistro = DateDiff(DateInterval.Day, Now(), CDate(objConversacion.Fecha))
+            FechaRegistro = DateDiff(DateInterval.Day, Now().Date, CDate(objConversacion.Fecha).Date)
             If FechaRegistro = 0 Then
                 txtFecha = txtFecha & "Hoy a las " & Format(CDate(objConversacion.Fecha), "HH:mm")
             ElseIf FechaRegistro = -1 Then
@@ -241,11 +242,17 @@ Public Class frmConversacion
             End If
 
             If (e.State And DrawItemState.Selected) = DrawItemState.Selected Then
-                e.Graphics.DrawString(txtFecha, New Font(e.Font.FontFamily, 11, FontStyle.Bold, GraphicsUnit.Pixel), Brushes.DarkGray, New RectangleF(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+                Using fntFecha As New Font(e.Font.FontFamily, 11, FontStyle.Bold, GraphicsUnit.Pixel)
+                    e.Graphics.DrawString(txtFecha, fntFecha, Brushes.DarkGray, New RectangleF(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+                End Using
             Else
-                e.Graphics.DrawString(txtFecha, New Font(e.Font.FontFamily, 10, FontStyle.Italic, GraphicsUnit.Pixel), Brushes.DarkGray, New RectangleF(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+                Using fntFecha As New Font(e.Font.FontFamily, 10, FontStyle.Italic, GraphicsUnit.Pixel)
+                    e.Graphics.DrawString(txtFecha, fntFecha, Brushes.DarkGray, New RectangleF(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+                End Using
             End If
-            e.Graphics.DrawString(objConversacion.Texto, New Font(e.Font.FontFamily, _SizeFuente, FontStyle.Regular, GraphicsUnit.Pixel), Brushes.DarkBlue, New RectangleF(Grec.X + 5, Grec.Y + 5, Grec.Width - 10, Grec.Height))
+            Using fntTexto As New Font(e.Font.FontFamily, _SizeFuente, FontStyle.Regular, GraphicsUnit.Pixel)
+                e.Graphics.DrawString(objConversacion.Texto, fntTexto, Brushes.DarkBlue, New RectangleF(Grec.X + 5, Grec.Y + 5, Grec.Width - 10, Grec.Height))
+            End Using
             Select Case objConversacion.Tipo
                 Case clsConversacion.ETipo.SMSEnviado
                     e.Graphics.DrawImage(My.Resources.forward, New Rectangle(e.Bounds.Width - 18, e.Bounds.Y, 16, 16))
@@ -257,6 +264,12 @@ Public Class frmConversacion
                     End If
             End Select
             e.DrawFocusRectangle()
+            BrushText.Dispose()
+            bsb.Dispose()
+            pgbr.Dispose()
+            pth.Dispose()
+            myBrush.Dispose()
+            myBrush2.Dispose()
         Catch ex As Exception
 
         End Try
@@ -358,6 +371,9 @@ Public Class frmConversacion
 
     Private Sub MarcarComoLeidoToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MarcarComoLeidoToolStripMenuItem.Click
         Me.Cursor = Cursors.WaitCursor
+        If ListBox1.SelectedIndex = -1 OrElse CType(ListBox1.SelectedItem, clsConversacion).Tipo <> clsConversacion.ETipo.SMSREcibido Then
+            Me.Cursor = Cursors.Default
+        End If
         If Me.MarcarComoLeidoToolStripMenuItem.Checked Then
             Me.marcarMensajeActualComoNoLeido()
         Else
