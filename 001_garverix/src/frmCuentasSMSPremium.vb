@@ -70,6 +70,7 @@ Public Class frmCuentasSMSPremium
         AddHandler frm.ChangeCuenta, AddressOf loadCuentas
         AddHandler frm.NewCuentaSMSPremium, AddressOf nuevaCuentaSMSPremium
         frm.ShowDialog()
+        frm.Dispose()
         Eventos.evento.newLog(Eventos.clsEvent.eModoEvent.SMSPremium, "")
     End Sub
 
@@ -85,6 +86,7 @@ Public Class frmCuentasSMSPremium
 
         AddHandler f.ChangeCuenta, AddressOf loadCuentas
         f.ShowDialog(Me)
+        f.Dispose()
     End Sub
 
     Private Sub removeCuentas()
