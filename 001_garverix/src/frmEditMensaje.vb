@@ -28,6 +28,7 @@ Public Class frmEditMensaje
                 Me.CtrEnvioTexto1.txtMensaje.Text = Mes.DR.Item("mensaje")
                 Me.CtrEnvioTexto1.TEXTChange()
                 Dim found As Boolean = False
+                Dim cm As Cuenta = Nothing
                 For Each c As Cuenta In obj
                     If c.Canal = 0 Then  'Web
                         ComboBox1.Items.Add(c)
@@ -35,8 +36,10 @@ Public Class frmEditMensaje
                             ComboBox1.SelectedItem = c
                         End If
                     ElseIf RS232.AT_MOBILE.IsConnectToMovil Then  'GSM
-                        Dim cm As New Cuenta(RS232.AT_MOBILE.IdCuenta)
-                        ComboBox1.Items.Add(cm)
+                        If cm Is Nothing Then
+                            cm = New Cuenta(RS232.AT_MOBILE.IdCuenta)
+                            ComboBox1.Items.Add(cm)
+                        End If
                         ' The GSM account is preselected only if no account has been chosen yet.
                         If c.DR.Item("idcuenta") = cm.DR.Item("idcuenta") AndAlso ComboBox1.Text = "" Then
                             ComboBox1.SelectedItem = cm
@@ -108,9 +111,9 @@ Public Class frmEditMensaje
             Mes.DR.Item("mensaje") = Me.CtrEnvioTexto1.txtMensaje.Text
             Mes.DR.Item("idcuenta") = CType(ComboBox1.SelectedItem, Cuenta).DR.Item("idcuenta")
             Mes.DR.Item("remitente") = ComboBox2.Text
-            ' On error the form closes without touching the list row.
+            ' On error the list row keeps its old text and the form stays open.
             If Mes.update().HayError Then
-                Me.Close()
+                MsgBox("No se pudo guardar el mensaje", MsgBoxStyle.Exclamation, ApplicationName)
             Else
                 ' Subitems 1 to 4 hold recipient, account, part count and text.
                 _lt.SubItems(1).Text = TextBox1.Text
@@ -290,7 +293,7 @@ Public Class frmEditMensaje
         newtext = "$notas"
         SustituirTextoContacto = SustituirTextoContacto.Replace(newtext, "")
 
-        newtext = "$sexo"
+        newtext = "$tts"
         SustituirTextoContacto = SustituirTextoContacto.Replace(newtext, "")
 
         Return SustituirTextoContacto.Trim
@@ -310,7 +313,10 @@ Public Class frmEditMensaje
         If selected And (Not cms) Then
             bgBrus = New SolidBrush(Colores.color1)
             g.FillRectangle(bgBrus, rc)
-            g.DrawRectangle(New Pen(Colores.color2), rc)
+            Using p As New Pen(Colores.color2)
+                g.DrawRectangle(p, rc)
+            End Using
+            bgBrus.Dispose()
         Else
             bgBrus = Brushes.White
             g.FillRectangle(bgBrus, e.Bounds)
@@ -342,6 +348,7 @@ Public Class frmEditMensaje
         End If
 
         g.FillRectangle(br, x - 20, y + 2, 10, 10)
+        br.Dispose()
         g.DrawString(nombreColor, ComboBox1.Font, Brushes.Black, x, y)
     End Sub
 
@@ -355,7 +362,8 @@ Public Class frmEditMensaje
         End If
         Dim Mes As New BandejaSalida.MensajeBandejaSalida(_idMensaje)
         ' The stored sender is matched without regard to case.
-        Dim devolver As String = IIf(Mes.DR.Item("remitente") Is DBNull.Value, "", CStr(Mes.DR.Item("remitente")).ToLower)
+        Dim devolver As String = ""
+        If Not (Mes.DR.Item("remitente") Is DBNull.Value) Then devolver = CStr(Mes.DR.Item("remitente")).ToLower
         Dim obj As clsSendSMS = cta.sms
         Try
             For Each [rem] As dcXMLSendNet.XMLRemitente In obj.getRemitentes
@@ -369,6 +377,7 @@ Public Class frmEditMensaje
                 ComboBox2.SelectedItem = ComboBox2.Items(0)
             End If
         Catch ex As Exception
+            If ComboBox2.Text = "" AndAlso devolver <> "" Then ComboBox2.SelectedIndex = ComboBox2.Items.Add(CStr(Mes.DR.Item("remitente")))
             ComboBox2.Enabled = False
         End Try
 
