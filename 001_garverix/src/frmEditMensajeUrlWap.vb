@@ -33,7 +33,7 @@ Public Class frmEditMensajeUrlWap
                 Else
                     If RS232.AT_MOBILE_PERSISTENT.AT_MOBILE.IsConnectToMovil Then
                         Dim tmpcuenta1 As New Cuenta(RS232.AT_MOBILE_PERSISTENT.AT_MOBILE.IdCuenta)
-                        Me.ComboBox1.Items.Add(tmpcuenta1)
+                        If Not Me.ComboBox1.Items.Contains(tmpcuenta1) Then Me.ComboBox1.Items.Add(tmpcuenta1)
                         ' Picks the connected phone's account only if nothing is selected yet, so
                         ' an earlier channel-0 match wins.
                         If tmpcuenta.DR("idcuenta") = tmpcuenta1.DR("idcuenta") AndAlso (ComboBox1.Text = "") Then
@@ -99,9 +99,10 @@ Public Class frmEditMensajeUrlWap
             tmpMensaje.DR("remitente") = Me.ComboBox2.Text
             Dim d As Conexiones.MessageDB
             d = tmpMensaje.update()
-            ' On error the list row keeps its old text. The dialog closes either way.
+            ' On error the list row keeps its old text and the dialog stays open.
             If d.HayError Then
-
+                MsgBox("No se pudo guardar el mensaje", MsgBoxStyle.Exclamation, ApplicationName)
+                Exit Sub
             Else
                 _lt.SubItems(1).Text = Me.TextBox1.Text
                 _lt.SubItems(4).Text = "[WAP] " & Me.CtrEnvioUrlWAP1.txtTitulo.Text & ": " & Me.CtrEnvioUrlWAP1.txtURL.Text
@@ -134,7 +135,10 @@ Public Class frmEditMensajeUrlWap
         If selected And (Not inComboEdit) Then
             backBrush = New SolidBrush(colores.color1)
             boxG.FillRectangle(backBrush, rect)
-            boxG.DrawRectangle(New Pen(colores.color2), rect)
+            Using borderPen As New Pen(colores.color2)
+                boxG.DrawRectangle(borderPen, rect)
+            End Using
+            backBrush.Dispose()
         Else
             backBrush = Brushes.White
             boxG.FillRectangle(backBrush, e.Bounds)
@@ -168,6 +172,7 @@ Public Class frmEditMensajeUrlWap
 
         boxG.FillRectangle(SampleBrush, Nameoffset - 20, YPosition + 2, ColorWidth, ColorHeight)
         boxG.DrawString(NameColor, Me.ComboBox1.Font, Brushes.Black, Nameoffset, YPosition)
+        SampleBrush.Dispose()
 
     End Sub
 
@@ -200,6 +205,11 @@ Public Class frmEditMensajeUrlWap
             End If
         Catch ex As Exception
             ' If senders cannot be fetched, the list is just disabled and no error is shown.
+            ' The stored sender is kept so saving does not clear it.
+            If Me.ComboBox2.Text = "" AndAlso remita <> "" Then
+                Me.ComboBox2.Items.Add(CStr(msj.DR("remitente")))
+                Me.ComboBox2.SelectedIndex = Me.ComboBox2.Items.Count - 1
+            End If
             Me.ComboBox2.Enabled = False
         End Try
 
