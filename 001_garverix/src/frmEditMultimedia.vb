@@ -31,6 +31,7 @@ Public Class frmEditMultimedia
             Me.CtrEnvioMultimedia1.Agregar_Multimedia(msg.DR("mensaje").split("|")(1), msg.DR("mensaje").split("|")(2))
 
             Dim FoundActiveCuenta As Boolean = False
+            Dim ct As Cuenta = Nothing
             For Each cta As Cuenta In C
                 If cta.Canal = 0 Then
                     Me.ComboBox1.Items.Add(cta)
@@ -39,8 +40,10 @@ Public Class frmEditMultimedia
                     End If
                 Else
                     If garverix.RS232.AT_MOBILE_PERSISTENT.AT_MOBILE.IsConnectToMovil Then
-                        Dim ct As New Cuenta(garverix.RS232.AT_MOBILE_PERSISTENT.AT_MOBILE.IdCuenta)
-                        Me.ComboBox1.Items.Add(ct)
+                        If ct Is Nothing Then
+                            ct = New Cuenta(garverix.RS232.AT_MOBILE_PERSISTENT.AT_MOBILE.IdCuenta)
+                            Me.ComboBox1.Items.Add(ct)
+                        End If
                         ' The connected-device account is selected only if no account has been
                         ' selected yet.
                         If cta.DR("idcuenta") = ct.DR("idcuenta") AndAlso Me.ComboBox1.Text = "" Then Me.ComboBox1.SelectedItem = ct
@@ -91,10 +94,10 @@ Public Class frmEditMultimedia
             msg.DR("destinatario") = TextBox1.Text
             msg.DR("idcuenta") = CType(Me.ComboBox1.SelectedItem, Cuenta).DR("idcuenta")
             msg.DR("remitente") = Me.ComboBox2.Text
-            ' On error the list row is left unchanged.
+            ' On error the list row is left unchanged and the form stays open.
             If msg.update.HayError Then
 
-                Me.Close()
+                MsgBox("No se pudo guardar el mensaje", MsgBoxStyle.Exclamation, ApplicationName)
 
             Else
 
@@ -126,7 +129,10 @@ Public Class frmEditMultimedia
         If isSelected And Not isComboEdit Then
             brush = New SolidBrush(Colores.color1)
             g.FillRectangle(brush, rf)
-            g.DrawRectangle(New Pen(Colores.color2), rf)
+            Using p As New Pen(Colores.color2)
+                g.DrawRectangle(p, rf)
+            End Using
+            brush.Dispose()
         Else
             brush = Brushes.White
             g.FillRectangle(brush, e.Bounds)
@@ -164,6 +170,7 @@ Public Class frmEditMultimedia
         End If
 
         g.FillRectangle(brush1, nLeft - 20, nTop + 2, 10, 10)
+        brush1.Dispose()
         ' the text next to it
         g.DrawString(tstr, ComboBox1.Font, Brushes.Black, CSng(nLeft), CSng(nTop))
 
@@ -197,6 +204,7 @@ Public Class frmEditMultimedia
             End If
         Catch ex As Exception
             ' Any failure loading senders leaves the list disabled and possibly partly filled.
+            If Me.ComboBox2.Text = "" AndAlso [rem] <> "" Then Me.ComboBox2.SelectedIndex = Me.ComboBox2.Items.Add(CStr(m.DR("remitente")))
             Me.ComboBox2.Enabled = False
         End Try
     End Sub
