@@ -57,6 +57,7 @@ Public Class frmEventos
         Dim frm As New frmTareaProgramada
         frm.EsEvento = True
         frm.ShowDialog()
+        frm.Dispose()
         ' The list reloads whatever the dialog result was.
         loadEventos()
     End Sub
@@ -92,6 +93,7 @@ Public Class frmEventos
         frm.EsEvento = True
         frm.idTarea = UsrListView1.SelectedItems(0).Tag
         frm.ShowDialog()
+        frm.Dispose()
         loadEventos()
     End Sub
     Private Sub btnEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEdit.Click
