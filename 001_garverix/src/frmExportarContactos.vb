@@ -159,6 +159,8 @@ Public Class frmExportarContactos
             ElseIf FE.RadioButton3.Checked Then
                 FE.Dispose()
             End If
+        Else
+            FE.Dispose()
         End If
     End Sub
 
