@@ -117,7 +117,7 @@ Partial Public Class frmImportContact
                             Case ctrImportCampo.ETipoImportacion.TextoFijo
                                 nombreFirst = Me.CtrImportCampo2.TextoFijo.Trim
                             Case ctrImportCampo.ETipoImportacion.Importar
-                                nombreFirst = campos(Me.CtrImportCampo2.ComboBox2.Text - 1)
+                                If campos.Length >= Me.CtrImportCampo2.ComboBox2.Text Then nombreFirst = campos(Me.CtrImportCampo2.ComboBox2.Text - 1)
 
                         End Select
 
@@ -287,12 +287,12 @@ Partial Public Class frmImportContact
             '0:normal, 1: el movil se ha obviado, 2:el movil es errone
             Dim m As VMovil
             ' In this path, fields are picked by column name instead of by position.
-            campos = fila.Item(cmbCampoMov.Text)
+            campos = fila.Item(cmbCampoMov.Text).ToString
             Dim nombre As String
             If cmbCampoNom.Text.ToLower = "no tiene" Then
                 nombre = campos
             Else
-                nombre = fila.Item(cmbCampoNom.Text)
+                nombre = fila.Item(cmbCampoNom.Text).ToString
             End If
             m = validandoMovil(campos, diccionario)
             Dim item As ListViewItem
