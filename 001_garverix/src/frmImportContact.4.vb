@@ -136,21 +136,37 @@ Partial Public Class frmImportContact
                 If dstrel Is Nothing = False Then
                     Dim reldtr As DataRow
                     ' Assumes the inserted contacts got consecutive ids ending at LastInsertId.
-                    ' With 5 items and LastInsertId 120, the ids linked to groups are 116 to 120.
-                    Dim PrimerID As Long = dst.DB.LastInsertId - UsrListView1.Items.Count + 1
+                    ' With 5 new items and LastInsertId 120, the new ids are 116 to 120. Updated
+                    ' items keep the id held in their Tag.
+                    Dim nNuevos As Long = 0
+                    For Each c As ListViewItem In UsrListView1.Items
+                        If c.ImageIndex = 0 Then nNuevos += 1
+                    Next
+                    Dim PrimerID As Long = dst.DB.LastInsertId - nNuevos + 1
                     lblInfo.Text &= vbNewLine & "Importando contactos a grupos"
                     For Each l As ListViewItem In UsrListView2.CheckedItems
-                        ' Every checked group gets one relation row per contact in the list, so 3
-                        ' groups and 5 contacts add 15 rows, saved in one Actualizar call.
-                        For index2 As Long = 0 To UsrListView1.Items.Count - 1
+                        ' Every checked group gets one relation row per contact in the list that it
+                        ' does not hold yet, so 3 groups and 5 new contacts add 15 rows, saved in
+                        ' one Actualizar call.
+                        Dim index2 As Long = 0
+                        For Each c As ListViewItem In UsrListView1.Items
                             reldtr = dstrel.Tables(0).NewRow
-                            reldtr("idContacto") = index2 + PrimerID
+                            If c.ImageIndex = 6 Then
+                                reldtr("idContacto") = CLng(Split(Split(CStr(c.Tag), vbNewLine)(0), vbTab)(1))
+                                If dstrel.Tables(0).Select("IdListaContactos=" & l.Tag & " AND idContacto=" & reldtr("idContacto")).Length > 0 Then Continue For
+                            Else
+                                reldtr("idContacto") = index2 + PrimerID
+                                index2 += 1
+                            End If
                             reldtr("IdListaContactos") = l.Tag
                             dstrel.Tables(0).Rows.Add(reldtr)
                             Application.DoEvents()
                         Next
                     Next
                     dstrel.DB.Actualizar(dstrel)
+                    If dstrel.DB.ErrorMensajes.HayError Then
+                        MsgBox("Error al importar contactos a grupos. " & vbNewLine & dstrel.DB.ErrorMensajes.mensaje, , ApplicationName)
+                    End If
                 End If
             End With
         End If
