@@ -303,14 +303,14 @@ Partial Public Class frmImportContact
                 item.ForeColor = Color.DarkGray
                 Contador += 1
             ElseIf m.Fallo = 0 Then
-                item = UsrListView1.Items.Add(campos, 0)
+                item = UsrListView1.Items.Add(m.NuevoMovil, 0)
                 item.SubItems.Add("")
                 item.SubItems.Add("")
 
                 ' Hashtable.Add throws if the key already exists, so a number reaching here must
                 ' not be in diccionario yet. Filling it lets validandoMovil compare later rows
                 ' with the ones already accepted.
-                diccionario.Add(campos, campos)
+                diccionario.Add(m.NuevoMovil, m.NuevoMovil)
             ElseIf m.Fallo = 1 Then
                 item = UsrListView1.Items.Add(m.NuevoMovil, 0)
                 item.SubItems.Add("")

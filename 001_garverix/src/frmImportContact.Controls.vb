@@ -48,6 +48,8 @@ Partial Public Class frmImportContact
         Catch ex As Exception
             MsgBox("Error al abrir el fichero Excel", MsgBoxStyle.Critical, ApplicationName)
             MsgBox(ex.ToString)
+            If objLibro IsNot Nothing Then objLibro.Close()
+            If objExcel IsNot Nothing Then objExcel.Quit()
             Exit Sub
         End Try
 
@@ -110,14 +112,14 @@ Partial Public Class frmImportContact
                 lista.ForeColor = Color.DarkGray
                 numCorrectos += 1
             ElseIf miMovil.Fallo = 0 Then
-                lista = UsrListView1.Items.Add(car2, 0)
+                lista = UsrListView1.Items.Add(miMovil.NuevoMovil, 0)
                 lista.SubItems.Add("")
                 lista.SubItems.Add("")
 
 
                 ' ListaDeImportacion holds every number accepted so far, so validandoMovil can
                 ' reject a repeat within the same sheet.
-                ListaDeImportacion.Add(car2, car2)
+                ListaDeImportacion.Add(miMovil.NuevoMovil, miMovil.NuevoMovil)
             ElseIf miMovil.Fallo = 1 Then
                 lista = UsrListView1.Items.Add(miMovil.NuevoMovil, 0)
                 lista.SubItems.Add("")
@@ -224,10 +226,10 @@ Partial Public Class frmImportContact
 
     Private Function validandoMovil(ByVal numero As String, ByVal listaImpotacion As Hashtable) As VMovil
         validandoMovil.Fallo = 0
-        validandoMovil.NuevoMovil = numero
 
         ' Replacing + with 00 lets IsNumeric accept numbers written in international form.
         numero = numero.Replace("+", "00")
+        validandoMovil.NuevoMovil = numero
 
         If numero = "" Then
             validandoMovil.Fallo = 2
@@ -294,9 +296,9 @@ Partial Public Class frmImportContact
     ''' </summary>
     Private Function validandoMovilNEW(ByVal numero As String) As VMovil
         validandoMovilNEW.Fallo = 0
-        validandoMovilNEW.NuevoMovil = numero
 
         numero = numero.Replace("+", "00")
+        validandoMovilNEW.NuevoMovil = numero
 
         If numero = "" Then
             validandoMovilNEW.Fallo = 2
@@ -498,6 +500,7 @@ Partial Public Class frmImportContact
         Dim sel As New frmLista
         AddHandler sel.NewLista, AddressOf Me.NewLista
         sel.ShowDialog()
+        sel.Dispose()
     End Sub
 
 

@@ -244,6 +244,17 @@ Public Class ContactsTests
     End Sub
 
     <Fact>
+    Public Sub ImportarAntiguo_MovilConMas()
+        NuevoContacto("Ana", "Ruiz", "0034600111222")
+        Using f As New frmImportContact
+            f.SendContacto("Nora" & vbTab & "+34633444555" & vbLf & "Ana" & vbTab & "+34600111222" & vbLf)
+            f.Show()
+            Llamar(f, "ImportandoContactos")
+        End Using
+        Assert.Equal("Ana Ruiz 0034600111222|Nora 0034633444555", Agenda())
+    End Sub
+
+    <Fact>
     Public Sub ImportarAntiguo_ListaEnviadaAlFormulario()
         NuevoContacto("Ana", "Ruiz", "0034600111222")
         Dim idL As Long = NuevaLista("Movil").DR("idlistacontactos")
