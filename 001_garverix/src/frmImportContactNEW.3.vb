@@ -382,9 +382,9 @@ Partial Public Class frmImportContactNEW
                 ' ending in "3" reads the mobile from array(2).
                 Dim nMovil As String = Split(UsrListView2.Columns(0).Tag, vbCrLf)(1) - 1
 
-                ' Rows with too few fields to reach the mobile column get no list item, but they
-                ' still advance the progress bar.
-                If array.Length > nMovil Then
+                ' Empty lines and rows with too few fields to reach the mobile column get no list
+                ' item, but they still advance the progress bar.
+                If array.Length > nMovil AndAlso strLinea <> "" Then
                     Dim Movil As String = array(nMovil)
                     Dim Nombre As String = ""
 
@@ -510,7 +510,7 @@ Partial Public Class frmImportContactNEW
             End If
         Next
 
-        LlblInfoProcess.Text = "Contactos nuevos: " & UsrListView2.Items.Count & "  Contactos actualizables: " & linesBuenas & "  Contactos incorrectos: " & linesMalas
+        LlblInfoProcess.Text = "Contactos nuevos: " & (UsrListView2.Items.Count - linesBuenas - linesMalas) & "  Contactos actualizables: " & linesBuenas & "  Contactos incorrectos: " & linesMalas
         ' The table is dropped after the preview. Going back and forward again re-runs
         ' ImportarDatos, which rebuilds it.
         TablaNombres.Clear()
