@@ -59,9 +59,9 @@ Partial Public Class frmImportContactNEW
                 ' The second line of a column's Tag holds the source position. Text positions are
                 ' 1-based, so a tag ending in "2" reads field index 1.
                 Dim posMovil As String = CDbl(Split(UsrListView2.Columns(0).Tag, vbCrLf)(1)) - 1
-                ' Lines with too few fields to reach the phone column are skipped and do not move
-                ' the progress bar.
-                If Exploded.Length > posMovil Then
+                ' Empty lines and lines with too few fields to reach the phone column are skipped,
+                ' but still move the progress bar.
+                If Exploded.Length > posMovil AndAlso Linea <> "" Then
                     Dim valor As String = Exploded(posMovil)
                     Dim nombre As String = ""
                     Dim respuesta As VMovil = validandoMovilNEW(valor)
@@ -172,7 +172,7 @@ Partial Public Class frmImportContactNEW
                 cabecera = False
             End If
         Next
-        LlblInfoProcess.Text = "Contactos nuevos: " & UsrListView2.Items.Count & _
+        LlblInfoProcess.Text = "Contactos nuevos: " & (UsrListView2.Items.Count - contactosInsertados - contactosNoInsertados) & _
             "  Contactos actualizables: " & contactosInsertados & "  Contactos incorrectos: " & contactosNoInsertados
         TablaNombres.Clear()
 
@@ -314,7 +314,7 @@ Partial Public Class frmImportContactNEW
             End If
         Next
 
-        LlblInfoProcess.Text = "Contactos nuevos: " & UsrListView2.Items.Count & "  Contactos actualizables: " & contactosInsertados & "  Contactos incorrectos: " & contactosNoInsertados
+        LlblInfoProcess.Text = "Contactos nuevos: " & (UsrListView2.Items.Count - contactosInsertados - contactosNoInsertados) & "  Contactos actualizables: " & contactosInsertados & "  Contactos incorrectos: " & contactosNoInsertados
         TablaNombres.Clear()
 
         TablaNombres = Nothing
