@@ -25,6 +25,7 @@ Partial Public Class frmImportContactNEW
             Me.Cursor = Cursors.Default
             MsgBox("No es posible importar este libro.", MsgBoxStyle.Exclamation, ApplicationName)
             LOG.log.newLog(LOG.clsLogsEvent.eModoLog.savefile, LOG.clsLogsEvent.eTipoLog._Error, "ABRIR LIBRO EXCEL (" + Me.txtFile.Text + "): " + ex.ToString, Nothing)
+            ExcelApp.QUIT()
             Exit Sub
         End Try
 
@@ -37,6 +38,8 @@ Partial Public Class frmImportContactNEW
             Me.Cursor = Cursors.Default
             MsgBox("No es posible leer esta hoja.", MsgBoxStyle.Exclamation, ApplicationName)
             LOG.log.newLog(LOG.clsLogsEvent.eModoLog.savefile, LOG.clsLogsEvent.eTipoLog._Error, "ABRIR HOJA EXCEL (" + Me.txtFile.Text + "): " + ex.ToString, Nothing)
+            ExcelLibro.Close()
+            ExcelApp.QUIT()
             Exit Sub
         End Try
 
@@ -76,7 +79,7 @@ Partial Public Class frmImportContactNEW
             ' This is the open-ended stop when no end row is set; with an end row, empty cells are
             ' still read.
             If totalPasadas = 0 And oHoja.cells(contador, CInt(columnaInicio)).value Is Nothing Then Exit While
-            Dim valorTotalMovil As String = oHoja.cells(contador, CInt(columnaInicio)).value
+            Dim valorTotalMovil As String = oHoja.cells(contador, CInt(columnaInicio)).value & ""
             Dim valorTotallibre As String = ""
             Dim movil As VMovil = validandoMovilNEW(valorTotalMovil.Trim)
             valorTotalMovil = movil.NuevoMovil.Trim
@@ -188,7 +191,7 @@ Partial Public Class frmImportContactNEW
         ExcelLibro = Nothing
         ExcelApp = Nothing
 
-        LlblInfoProcess.Text = "Contactos nuevos: " & UsrListView2.Items.Count & "  Contactos actualizables: " & numCamposUsados & "  Contactos incorrectos: " & repetidos
+        LlblInfoProcess.Text = "Contactos nuevos: " & (UsrListView2.Items.Count - numCamposUsados - repetidos) & "  Contactos actualizables: " & numCamposUsados & "  Contactos incorrectos: " & repetidos
 
         TablaNombres.Clear()
         TablaNombres = Nothing
@@ -218,9 +221,9 @@ Partial Public Class frmImportContactNEW
                 miRegistro.Remove()
             End If
         Next
-        LlblInfoProcess.Text = "Importando " & UsrListView1.Items.Count & " contactos."
+        LlblInfoProcess.Text = "Importando " & UsrListView2.Items.Count & " contactos."
         Me.ProgressBar1.Value = 0
-        Me.ProgressBar1.Maximum = UsrListView1.Items.Count
+        Me.ProgressBar1.Maximum = UsrListView2.Items.Count
         Me.ProgressBar1.Visible = True
 
         ' The whole table is loaded. New and edited rows are kept in memory and saved in one call
@@ -402,6 +405,9 @@ Partial Public Class frmImportContactNEW
 
                     ' All new links for every checked group are saved in one call.
                     rsListasContactos.DB.Actualizar(rsListasContactos)
+                    If rsListasContactos.DB.ErrorMensajes.HayError Then
+                        MsgBox("Error al importar contactos a grupos. " & vbCrLf & rsListasContactos.DB.ErrorMensajes.mensaje, MsgBoxStyle.OkOnly, ApplicationName)
+                    End If
                 End If
             End With
         End If
