@@ -6,16 +6,16 @@ Partial Public Class frmImportContactNEW
 
     ''' <summary>
     ''' Fallo is 0 when the number is accepted unchanged, 1 when a prefix was added and 2 when it is
-    ''' rejected. NuevoMovil starts as the raw input, so a rejected number keeps its original text.
+    ''' rejected. NuevoMovil starts as the input with "+" turned into "00".
     ''' </summary>
     Private Function validandoMovilNEW(ByVal numero As String) As VMovil
         validandoMovilNEW.Fallo = 0
-        validandoMovilNEW.NuevoMovil = numero
 
 
-        ' Only the working copy gets "00" in place of "+". NuevoMovil keeps the text as passed in
-        ' unless a prefix branch below overwrites it.
+        ' "+" becomes "00" in the number that is checked and returned, so "+34612345678" is
+        ' checked and stored as "0034612345678".
         numero = numero.Replace("+", "00")
+        validandoMovilNEW.NuevoMovil = numero
 
         ' The checks run in order and the first one that fails sets the message. A number already
         ' starting with "00" gets no prefix.
@@ -421,6 +421,7 @@ salir:
             Me.Cursor = Cursors.Default
             MsgBox("No es posible importar este libro.", MsgBoxStyle.Exclamation, ApplicationName)
             LOG.log.newLog(LOG.clsLogsEvent.eModoLog.savefile, LOG.clsLogsEvent.eTipoLog._Error, "ABRIR LIBOR EXCEL (" & Me.txtFile.Text & "): " & ex.ToString, Nothing)
+            exc.QUIT()
 
             Exit Sub
         End Try
