@@ -40,6 +40,7 @@ Partial Public Class frmImportContactNEW
             Me.Cursor = Cursors.Default
             MsgBox("No es posible importar este libro.", MsgBoxStyle.Exclamation, Module1.ApplicationName)
             LOG.log.newLog(LOG.clsLogsEvent.eModoLog.savefile, LOG.clsLogsEvent.eTipoLog._Error, "ABRIR LIBRO EXCEL (" & txtFile.Text & "): " & ex.ToString, Nothing)
+            xlsApp.QUIT()
             Exit Sub
         End Try
 
@@ -50,6 +51,8 @@ Partial Public Class frmImportContactNEW
             Me.Cursor = Cursors.Default
             MsgBox("No es posible leer esta hoja.", MsgBoxStyle.Exclamation, Module1.ApplicationName)
             LOG.log.newLog(LOG.clsLogsEvent.eModoLog.savefile, LOG.clsLogsEvent.eTipoLog._Error, "ABRIR HOJA EXCEL (" & txtFile.Text & "): " & ex.ToString, Nothing)
+            xlBook.Close()
+            xlsApp.QUIT()
             Exit Sub
         End Try
         '-- Columnas
@@ -301,6 +304,7 @@ Partial Public Class frmImportContactNEW
         ' shown reaches NewLista.
         AddHandler frm.NewLista, AddressOf NewLista
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub RadioButton2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton2.CheckedChanged
