@@ -24,7 +24,11 @@ Public Class frmImportLastVersion
             Importar()
 
             ProgressBar1.Visible = False
-            Label1.Text = "Importación Finalizada, pulse 'Cerrar' para continuar"
+            If db.errorConexion Then
+                Label1.Text = "No es posible conectar con la Base de Datos a importar, pulse 'Cerrar' para continuar"
+            Else
+                Label1.Text = "Importación Finalizada, pulse 'Cerrar' para continuar"
+            End If
             lblInfo.Text = ""
             Button1.Tag = "a"
             Button1.Text = "Cerrar"
@@ -210,7 +214,7 @@ Public Class frmImportLastVersion
                         Dim ds2 As DataSet = db.consulta("select * from abogrup where grupo=" & row("grupo"))
                         For Each row2 As DataRow In ds2.Tables(0).Rows
                             Dim co As New Contacto(row2("abonado"), False, False, 0)
-                            If co Is Nothing Then
+                            If co.DR Is Nothing Then
 
                             Else
                                 lista.addContacto(co.DR("idcontacto"))
@@ -312,8 +316,8 @@ Public Class frmImportLastVersion
             cp.DR("hora") = row("hora")
             cp.DR("periodicidad") = row("periodicidad")
             cp.DR("fechaini") = row("fechaini")
-            If row("fechafin") > CDate("31/12/9998") Then
-                cp.DR("fechafin") = CDate("31/12/9998")
+            If Not IsDBNull(row("fechafin")) AndAlso row("fechafin") > New Date(9998, 12, 31) Then
+                cp.DR("fechafin") = New Date(9998, 12, 31)
             Else
                 cp.DR("fechafin") = row("fechafin")
             End If
