@@ -244,7 +244,6 @@ Public Class frmImportMensajesManual
                 UsrListView1.Columns.Add("Estado", 120, HorizontalAlignment.Left)
 
                 loadFile()
-                lblInfo.Text = CStr(UsrListView1.Items.Count) + " mensajes para importar."
                 UsrListView1.AutoResizeColumns(ColumnHeaderAutoResizeStyle.HeaderSize)
             Case 3
                 ' Messages are queued before contacts are created. The contact loop below walks
@@ -348,6 +347,7 @@ Public Class frmImportMensajesManual
 
 
         Me.Cursor = Cursors.WaitCursor
+        Me.Enabled = False
 
         Dim strMovil As String
         Dim strNombre As String
@@ -449,7 +449,8 @@ Public Class frmImportMensajesManual
 
                 End If
             End If
-            ' Lets the progress bar repaint during long files; other UI events can also run here.
+            ' Lets the progress bar repaint during long files; the form is disabled meanwhile, so
+            ' its buttons cannot run here.
             Application.DoEvents()
         Next
 
@@ -457,6 +458,7 @@ Public Class frmImportMensajesManual
 
         ProgressBar1.Visible = False
 
+        lblInfo.Text = CStr(UsrListView1.Items.Count) + " mensajes para importar."
         If intErrorNum > 0 Then
             ' Share of rejected rows among shown rows: 3 of 12 gives 3*100/12 = 25, shown as
             ' "25%".
@@ -464,6 +466,7 @@ Public Class frmImportMensajesManual
         End If
         btnSiguiente.Enabled = True
         Me.Cursor = Cursors.Default
+        Me.Enabled = True
     End Sub
     ''' <summary>
     ''' An empty number, a non-numeric one, or one shorter than 5 characters is rejected. Without a
@@ -582,6 +585,7 @@ Public Class frmImportMensajesManual
         ' Refreshes the group list when frmLista reports a change.
         AddHandler frm.ChangeLista, AddressOf Me.loadListas
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub ImportandoMensajes()
