@@ -70,6 +70,7 @@ Partial Public Class frmListas
         MenuDeleteLista.Enabled = btnRemove.Enabled
         MenuEditarContact.Enabled = btnEdit.Enabled
         MenuPiblicarLista.Enabled = btnEdit.Enabled
+        MenuExportarContactos.Enabled = btnEdit.Enabled
         btnPublicarLista.Enabled = btnEdit.Enabled
 
         ' Publishing and exporting need exactly one selected group that has contacts, so each such
