@@ -348,15 +348,15 @@ Partial Public Class frmMainNew
         ' Compares major, then minor, then patch. Only a strictly greater server part at the first
         ' differing level offers an update. Example: server "3.2.0" against local "3.1.9" offers
         ' it; "3.1.9" against "3.1.9" does not.
-        If proteetedVersion(0) > myVersion(0) Then
+        If Val(proteetedVersion(0)) > Val(myVersion(0)) Then
             Nueva_versión = True
         Else
             If proteetedVersion(0) = myVersion(0) Then
-                If proteetedVersion(1) > myVersion(1) Then
+                If Val(proteetedVersion(1)) > Val(myVersion(1)) Then
                     Nueva_versión = True
                 Else
                     If proteetedVersion(1) = myVersion(1) Then
-                        If proteetedVersion(2) > myVersion(2) Then
+                        If Val(proteetedVersion(2)) > Val(myVersion(2)) Then
                             Nueva_versión = True
                         ElseIf proteetedVersion(2) = myVersion(2) Then
                             Nueva_versión = False
