@@ -769,7 +769,7 @@ Partial Class frmMainNew
         '
         'OpenFileDialog1
         '
-        Me.OpenFileDialog1.Filter = "Base de Datos|(*.mdb)"
+        Me.OpenFileDialog1.Filter = "Base de Datos|*.mdb"
         Me.OpenFileDialog1.Title = "Seleccione la Base de Datos que desea eliminar."
         '
         'tmLoad
