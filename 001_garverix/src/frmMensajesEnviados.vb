@@ -81,6 +81,10 @@ Public Class frmMensajesEnviados
         Dim DR As DataRow
         Dim DS As DataSet = BBDD.consulta(sql)
         If DS Is Nothing Then
+            Me.UsrListView1.EndUpdate()
+            Me.lblInfo.Text = Me.UsrListView1.Items.Count & " Mensajes"
+            Me.MenuExportarMensajes.Enabled = (Me.UsrListView1.Items.Count > 0)
+            UsrListView1_SelectedIndexChanged(Nothing, Nothing)
             Me.Cursor = Cursors.Default
             Exit Sub
         End If
@@ -241,9 +245,12 @@ Public Class frmMensajesEnviados
             Me.Cursor = Cursors.WaitCursor
             ' Kept disabled while writing so the export cannot be started again.
             Me.MenuExportarMensajes.Enabled = False
-            exportar()
-            Me.MenuExportarMensajes.Enabled = True
-            Me.Cursor = Cursors.Default
+            Try
+                exportar()
+            Finally
+                Me.MenuExportarMensajes.Enabled = True
+                Me.Cursor = Cursors.Default
+            End Try
         End If
 
     End Sub
@@ -253,12 +260,15 @@ Public Class frmMensajesEnviados
         Dim lt As ListViewItem
         ' Overwrites any existing file and writes in the system default ANSI encoding.
         Dim sradfile As StreamWriter = New System.IO.StreamWriter(Me.SaveFileDialog1.FileName, False, System.Text.Encoding.Default)
-        For Each lt In Me.UsrListView1.Items
-            ' Columns follow collection order: date, name, recipient, account, message, separated
-            ' by tabs.
-            sradfile.WriteLine(lt.Text & Chr(9) & lt.SubItems(1).Text & Chr(9) & lt.SubItems(2).Text & Chr(9) & lt.SubItems(3).Text & Chr(9) & lt.SubItems(4).Text)
-        Next
-        sradfile.Close()
+        Try
+            For Each lt In Me.UsrListView1.Items
+                ' Columns follow collection order: date, name, recipient, account, message, separated
+                ' by tabs.
+                sradfile.WriteLine(lt.Text & Chr(9) & lt.SubItems(1).Text & Chr(9) & lt.SubItems(2).Text & Chr(9) & lt.SubItems(3).Text & Chr(9) & lt.SubItems(4).Text)
+            Next
+        Finally
+            sradfile.Close()
+        End Try
         LOG.log.newLog(LOG.clsLogsEvent.eModoLog.savefile, LOG.clsLogsEvent.eTipoLog._Info, Me.UsrListView1.Items.Count & " Mensajes Enviados exportado al fichero " & Me.SaveFileDialog1.FileName, Nothing)
         LOG.log.newLog(LOG.clsLogsEvent.eModoLog.savefile, LOG.clsLogsEvent.eTipoLog._Info, "-------------------------------------------------------------------", Nothing)
 
