@@ -74,6 +74,7 @@ Public Class frmMensajesPredefinidos
         AddHandler myForm.ChangeTexto, AddressOf changeMensaje
 
         myForm.ShowDialog()
+        myForm.Dispose()
 
     End Sub
 
@@ -95,6 +96,7 @@ Public Class frmMensajesPredefinidos
         AddHandler myForm.ChangeTexto, AddressOf changeMensaje
 
         myForm.ShowDialog()
+        myForm.Dispose()
     End Sub
 
     Private Sub deleteMensaje()
@@ -108,7 +110,10 @@ Public Class frmMensajesPredefinidos
                 mp.delete()
 
 
-                mp.update()
+                Dim myResult As Conexiones.MessageDB = mp.update
+                If myResult.HayError Then
+                    MsgBox("Error: " & myResult.numError & ControlChars.NewLine & myResult.mensaje, MsgBoxStyle.Exclamation, ApplicationName())
+                End If
 
             Next
             ' Reloads once after the loop, because clearing the list empties SelectedItems while
