@@ -233,4 +233,9 @@ Public Class frmMobileMensajes
         loadMensajes()
 
     End Sub
+
+    Private Sub frmMobileMensajes_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+        RemoveHandler RS232.AT_MOBILE_PERSISTENT.AT_MOBILE.NuevoMensajeRecibidoPeticion, AddressOf nuevoMensaje
+        RemoveHandler RS232.AT_MOBILE_PERSISTENT.AT_MOBILE.Progess, AddressOf progress
+    End Sub
 End Class
