@@ -39,6 +39,8 @@ Public Class frmRespuestaAsincrona
 
         If resultado.fallo Then
             MsgBox("Error al conectar con la plataforma" & vbCrLf & resultado.DescripcionError, MsgBoxStyle.Exclamation, garverix.ApplicationName)
+        ElseIf InStr(resultado.ContenidoWeb, "<") = 0 Then
+            MsgBox("Error al conectar con la plataforma" & vbCrLf & resultado.ContenidoWeb, MsgBoxStyle.Exclamation, garverix.ApplicationName)
         Else
             Dim xmlMensaje As New DataSet
             Dim srXML As New IO.StringReader(Mid(resultado.ContenidoWeb, InStr(resultado.ContenidoWeb, "<")))
