@@ -237,7 +237,6 @@ Public Class frmSelectContactMobile
 
         Dim go As Integer = 0
         If Me._store = "SM" Then
-            NumContactosSIM += 1
             go = 1
         End If
 
@@ -252,6 +251,7 @@ Public Class frmSelectContactMobile
             lv.SubItems.Add(movil)
             lv.Tag = id
             lv = Nothing
+            If go = 1 Then NumContactosSIM += 1
 
             ' This exact format is rebuilt in MenuContactosDelete_Click to find the entry again,
             ' so the two must match.
@@ -392,14 +392,15 @@ Public Class frmSelectContactMobile
         LOG.log.newLog(LOG.clsLogsEvent.eModoLog.savefile, LOG.clsLogsEvent.eTipoLog._Info, "-------------------------------------------------------------------", Nothing)
 
         ' File.Create overwrites an existing file. Encoding.Default is the system ANSI code page.
-        Dim csv As New System.IO.StreamWriter(System.IO.File.Create(SaveFileDialog1.FileName), System.Text.Encoding.Default)
+        Using csv As New System.IO.StreamWriter(System.IO.File.Create(SaveFileDialog1.FileName), System.Text.Encoding.Default)
 
-        For Each li As ListViewItem In UsrListView1.Items
-            ' One line per contact, number first, for example "600111222;Name".
-            csv.WriteLine(li.SubItems(1).Text & ";" & li.Text)
-        Next
+            For Each li As ListViewItem In UsrListView1.Items
+                ' One line per contact, number first, for example "600111222;Name".
+                csv.WriteLine(li.SubItems(1).Text & ";" & li.Text)
+            Next
 
-        csv.Close()
+            csv.Close()
+        End Using
         LOG.log.newLog(LOG.clsLogsEvent.eModoLog.messagebox, LOG.clsLogsEvent.eTipoLog._Info, UsrListView1.Items.Count & " Contactos del móvil exportado al fichero " & SaveFileDialog1.FileName, Nothing)
         LOG.log.newLog(LOG.clsLogsEvent.eModoLog.savefile, LOG.clsLogsEvent.eTipoLog._Info, "-------------------------------------------------------------------", Nothing)
     End Sub
@@ -533,7 +534,18 @@ Public Class frmSelectContactMobile
         Try
             Me.readAgendaMovil()
         Catch ex As Exception
-
+            _CanStop = False
+            Me.ProgressBar1.Visible = False
+            Me.Cursor = Cursors.Default
+            Me.ComboBox1.Enabled = True
+            Me.btnActualizar.Enabled = True
+            Me.btnAceptar.Enabled = True
+            Me.btnAdd.Enabled = True
+            Me.btnImportar.Enabled = True
+            Me.btnExport.Enabled = UsrListView1.Items.Count > 0
+            Me.btnRemove.Enabled = UsrListView1.SelectedItems.Count > 0
+            Me.UsrListView1.ContextMenu = Me.ContextMenu1
+            LOG.log.newLog(LOG.clsLogsEvent.eModoLog.messagebox, LOG.clsLogsEvent.eTipoLog._Error, ex.Message, Nothing)
         End Try
     End Sub
 
