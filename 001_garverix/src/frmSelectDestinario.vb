@@ -38,6 +38,7 @@ Public Class frmSelectDestinario
 
     Private Sub VienedeAgenda(ByVal numeros As Hashtable)
         Dim s As String
+        If CtrAutoCompleteTextBox1.TextBox1.ForeColor = Color.DarkGray Then CtrAutoCompleteTextBox1.TextBox1.Text = ""
         For Each s In numeros.Keys
             ' Same separator rule as NewContact; keys arrive in Hashtable order, not in selection
             ' order.
@@ -112,6 +113,7 @@ Public Class frmSelectDestinario
 
         If moviles.Count = 0 Then
             MsgBox("Los destinatarios incluidos no son validos", MsgBoxStyle.Exclamation, "Error")
+            Exit Sub
         End If
 
         RaiseEvent AgregateMensales(moviles, CtrEnvioTexto1.txtMensaje.Text)
@@ -130,6 +132,8 @@ Public Class frmSelectDestinario
         Dim sb As New frmAgenda
         AddHandler sb.SelectContacts, AddressOf VienedeAgenda
         sb.ShowDialog(Me)
+        RemoveHandler sb.SelectContacts, AddressOf VienedeAgenda
+        sb.Dispose()
     End Sub
 
     Private Sub CtrEnvioTexto1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CtrEnvioTexto1.Load
