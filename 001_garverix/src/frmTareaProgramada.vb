@@ -3,7 +3,7 @@ Public Class frmTareaProgramada
 
     Public Property EsEvento() As Boolean
         Get
-            Return TabControl1.TabPages.Count <> 0
+            Return TabControl1.TabPages.Count = 2
         End Get
         Set(ByVal Value As Boolean)
             ' Setting False does nothing. The mode can only be switched on.
