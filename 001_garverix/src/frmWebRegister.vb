@@ -5,10 +5,22 @@ Public Class frmWebRegister
 
     Private Sub AxWebBrowser1_DocumentComplete(ByVal sender As Object, ByVal e As AxSHDocVw.DWebBrowserEvents2_DocumentCompleteEvent) Handles AxWebBrowser1.DocumentComplete
         StatusBarPanel2.Text = "conectado"
-        ' Each loaded page must carry the form frmregwok with a result field. Credentials are
+        ' Pages without the form frmregwok and its result field are ignored. Credentials are
         ' raised only when that field reads "ok".
-        If AxWebBrowser1.Document.frmregwok.result.Value = "ok" Then
-            RaiseEvent NewRegistro(AxWebBrowser1.Document.frmregwok.username.Value, AxWebBrowser1.Document.frmregwok.passwd.Value)
+        Dim registrado As Boolean = False
+        Dim usuario As String = Nothing
+        Dim clave As String = Nothing
+        Try
+            If AxWebBrowser1.Document.frmregwok.result.Value = "ok" Then
+                usuario = AxWebBrowser1.Document.frmregwok.username.Value
+                clave = AxWebBrowser1.Document.frmregwok.passwd.Value
+                registrado = True
+            End If
+        Catch ex As Exception
+            registrado = False
+        End Try
+        If registrado Then
+            RaiseEvent NewRegistro(usuario, clave)
         End If
     End Sub
 
