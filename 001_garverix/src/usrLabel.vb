@@ -21,7 +21,9 @@ Public Class usrLabel
     End Sub
 
     Private Sub usrLabel_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
-        e.Graphics.DrawString(_text, Me.Font, New SolidBrush(Me.ForeColor), 0, 0)
+        Using brush As New SolidBrush(Me.ForeColor)
+            e.Graphics.DrawString(_text, Me.Font, brush, 0, 0)
+        End Using
     End Sub
 
     ''' <summary>
