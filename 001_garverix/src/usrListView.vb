@@ -116,7 +116,9 @@ Public Class usrListView
         If e.Item.Selected Then
             Dim r As Rectangle = e.Item.Bounds
             r.Inflate(-1, -1)
-            e.Graphics.DrawRectangle(New Pen(Colores.color2), r)
+            Using outlinePen As New Pen(Colores.color2)
+                e.Graphics.DrawRectangle(outlinePen, r)
+            End Using
         End If
     End Sub
 
@@ -129,8 +131,9 @@ Public Class usrListView
                 If (e.Item.Index Mod 2 = 0) Then
                     e.Graphics.FillRectangle(Brushes.White, e.Bounds)
                 Else
-                    Dim myBrush As New System.Drawing.Drawing2D.LinearGradientBrush(e.Bounds, Color.LightGray, Color.White, Drawing2D.LinearGradientMode.Horizontal)
-                    e.Graphics.FillRectangle(myBrush, e.Bounds)
+                    Using myBrush As New System.Drawing.Drawing2D.LinearGradientBrush(e.Bounds, Color.LightGray, Color.White, Drawing2D.LinearGradientMode.Horizontal)
+                        e.Graphics.FillRectangle(myBrush, e.Bounds)
+                    End Using
                 End If
             Else
                 Dim rc As Rectangle = e.Bounds
@@ -138,26 +141,28 @@ Public Class usrListView
                 rc.Inflate(0, -1)
                 e.Graphics.FillRectangle(New SolidBrush(Colores.color1), rc)
             End If
-            If e.ColumnIndex = 0 Then
-                Select Case Columns(e.ColumnIndex).TextAlign
-                    Case HorizontalAlignment.Right
-                        ' Line breaks become one character so a multi-line value stays on a single
-                        ' line; text starts 18 pixels in to clear the 16 by 16 icon.
-                        e.Graphics.DrawString(Replace(e.SubItem.Text, vbCrLf, Chr(127)), e.Item.Font, New SolidBrush(e.Item.ForeColor), e.Bounds.Left + 18, e.Bounds.Top, New StringFormat(StringFormatFlags.DirectionRightToLeft Or StringFormatFlags.DisplayFormatControl Or StringFormatFlags.LineLimit))
-                    Case Else
-                        e.Graphics.DrawString(Replace(e.SubItem.Text, vbCrLf, Chr(127)), e.Item.Font, New SolidBrush(e.Item.ForeColor), e.Bounds.Left + 18, e.Bounds.Top, New StringFormat(StringFormatFlags.DisplayFormatControl Or StringFormatFlags.LineLimit))
-                End Select
-                If Me.SmallImageList IsNot Nothing Then
-                    e.Graphics.DrawImage(Me.SmallImageList.Images(e.Item.ImageIndex), e.Bounds.Left, e.Bounds.Top, 16, 16)
+            Using textBrush As New SolidBrush(e.Item.ForeColor), rtlFormat As New StringFormat(StringFormatFlags.DirectionRightToLeft Or StringFormatFlags.DisplayFormatControl Or StringFormatFlags.LineLimit), ltrFormat As New StringFormat(StringFormatFlags.DisplayFormatControl Or StringFormatFlags.LineLimit)
+                If e.ColumnIndex = 0 Then
+                    Select Case Columns(e.ColumnIndex).TextAlign
+                        Case HorizontalAlignment.Right
+                            ' Line breaks become one character so a multi-line value stays on a single
+                            ' line; text starts 18 pixels in to clear the 16 by 16 icon.
+                            e.Graphics.DrawString(Replace(e.SubItem.Text, vbCrLf, Chr(127)), e.Item.Font, textBrush, e.Bounds.Left + 18, e.Bounds.Top, rtlFormat)
+                        Case Else
+                            e.Graphics.DrawString(Replace(e.SubItem.Text, vbCrLf, Chr(127)), e.Item.Font, textBrush, e.Bounds.Left + 18, e.Bounds.Top, ltrFormat)
+                    End Select
+                    If Me.SmallImageList IsNot Nothing AndAlso e.Item.ImageIndex >= 0 Then
+                        e.Graphics.DrawImage(Me.SmallImageList.Images(e.Item.ImageIndex), e.Bounds.Left, e.Bounds.Top, 16, 16)
+                    End If
+                Else
+                    Select Case Columns(e.ColumnIndex).TextAlign
+                        Case HorizontalAlignment.Right
+                            e.Graphics.DrawString(Replace(e.SubItem.Text, vbCrLf, Chr(127)), e.Item.Font, textBrush, e.Bounds, rtlFormat)
+                        Case Else
+                            e.Graphics.DrawString(Replace(e.SubItem.Text, vbCrLf, Chr(127)), e.Item.Font, textBrush, e.Bounds, ltrFormat)
+                    End Select
                 End If
-            Else
-                Select Case Columns(e.ColumnIndex).TextAlign
-                    Case HorizontalAlignment.Right
-                        e.Graphics.DrawString(Replace(e.SubItem.Text, vbCrLf, Chr(127)), e.Item.Font, New SolidBrush(e.Item.ForeColor), e.Bounds, New StringFormat(StringFormatFlags.DirectionRightToLeft Or StringFormatFlags.DisplayFormatControl Or StringFormatFlags.LineLimit))
-                    Case Else
-                        e.Graphics.DrawString(Replace(e.SubItem.Text, vbCrLf, Chr(127)), e.Item.Font, New SolidBrush(e.Item.ForeColor), e.Bounds, New StringFormat(StringFormatFlags.DisplayFormatControl Or StringFormatFlags.LineLimit))
-                End Select
-            End If
+            End Using
         Else
             ' Column 0 text keeps its line breaks and sits one pixel lower than in other columns.
             If e.ColumnIndex = 0 Then
@@ -181,7 +186,7 @@ Public Class usrListView
                     Case Else
                         e.Graphics.DrawString(e.SubItem.Text, e.Item.Font, New SolidBrush(e.Item.ForeColor), e.Bounds.Left + 18, e.Bounds.Top + 1, New StringFormat(StringFormatFlags.DisplayFormatControl Or StringFormatFlags.LineLimit))
                 End Select
-                If Me.SmallImageList IsNot Nothing Then
+                If Me.SmallImageList IsNot Nothing AndAlso e.Item.ImageIndex >= 0 Then
                     e.Graphics.DrawImage(Me.SmallImageList.Images(e.Item.ImageIndex), e.Bounds.Left, e.Bounds.Top, 16, 16)
                 End If
             Else

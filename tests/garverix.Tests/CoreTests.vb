@@ -74,4 +74,16 @@ Public Class CoreTests
             File.Delete(f)
         End Try
     End Sub
+
+    ''' <summary>A sent message of type 0 has image index -1 in the sent list; its row is drawn without an icon.</summary>
+    <Fact>
+    Public Sub ListaDibujada_FilaSinIcono()
+        Using lv As New usrListView With {.SmallImageList = New ImageList()}, bmp As New Drawing.Bitmap(200, 20), g As Drawing.Graphics = Drawing.Graphics.FromImage(bmp)
+            lv.SmallImageList.Images.Add(New Drawing.Bitmap(16, 16))
+            lv.Columns.Add("Fecha")
+            Dim it As ListViewItem = lv.Items.Add("01/01/2024", -1)
+            Dim ev As New DrawListViewSubItemEventArgs(g, New Drawing.Rectangle(0, 0, 100, 20), it, it.SubItems(0), 0, 0, lv.Columns(0), 0)
+            lv.GetType().GetMethod("usrListView_DrawSubItem", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(lv, {lv, ev})
+        End Using
+    End Sub
 End Class
