@@ -96,6 +96,7 @@ Public Class frmMensajesProgramados
     Private Sub ADD()
         Dim frm As New frmTareaProgramada
         frm.ShowDialog()
+        frm.Dispose()
         ' Reloads whatever the dialog result was, so saved changes and new next-run dates appear.
         loadTareas()
     End Sub
@@ -135,6 +136,7 @@ Public Class frmMensajesProgramados
         ' one is selected.
         frm.idTarea = CLng(UsrListView1.SelectedItems(0).Tag)
         frm.ShowDialog()
+        frm.Dispose()
         loadTareas()
     End Sub
 
