@@ -167,6 +167,7 @@ Partial Public Class frmImportContact
                 Catch f As Exception
                     MsgBox("No es posible importar este libro.", MsgBoxStyle.Exclamation, ApplicationName)
                     LOG.log.newLog(LOG.clsLogsEvent.eModoLog.savefile, LOG.clsLogsEvent.eTipoLog._Error, "ABRIR LIBOR EXCEL (" & txtFile.Text & "): " & f.ToString, Nothing)
+                    Ex.Quit()
                     Return
                 End Try
 
