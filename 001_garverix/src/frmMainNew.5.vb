@@ -50,6 +50,7 @@ Partial Public Class frmMainNew
     ''' Text "a;" or "a; " (trimmed, it ends with ";") gives "a;b" or "a; b". Text "a" gives "a; b".
     ''' </summary>
     Private Sub agregarDestinatarioSendMsg(ByVal movil As String)
+        If CtrEnvioSMS1.CtrAutoCompleteTextBox1.TextBox1.ForeColor = Color.DarkGray Then CtrEnvioSMS1.CtrAutoCompleteTextBox1.TextBox1.Text = ""
 
         If CtrEnvioSMS1.CtrAutoCompleteTextBox1.TextBox1.Text.Trim = "" Then
             CtrEnvioSMS1.CtrAutoCompleteTextBox1.TextBox1.Text = movil
