@@ -30,8 +30,6 @@ Public Class clsHTTP
                 s = w.GetResponseStream()
                 sr = New IO.StreamReader(s, g)
                 result = sr.ReadToEnd()
-                sr.Close()
-                w.Close()
                 w.Close()
                 res.fallo = False
                 res.ContenidoWeb = result
@@ -72,7 +70,6 @@ Public Class clsHTTP
                 s = w.GetResponseStream()
                 sr = New IO.StreamReader(s, g)
                 result = sr.ReadToEnd()
-                sr.Close()
                 w.Close()
                 res.fallo = False
                 res.ContenidoWeb = result

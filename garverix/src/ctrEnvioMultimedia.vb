@@ -43,11 +43,6 @@ Public Class ctrEnvioMultimedia
         If OpenFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
             Me.btnOpen.Tag = OpenFileDialog1.FileName
             Agregar_Multimedia(OpenFileDialog1.FileName, Me.txtTitulo.Text)
-            Try
-                If Not _isQuickTime AndAlso tipo <> clsUpLoadMultimedia.eTipoMultimedia.Juego Then Me.AxWindowsMediaPlayer1.Visible = True
-            Catch ex As Exception
-
-            End Try
         End If
 
         repaint()

@@ -398,8 +398,6 @@ Public Class frmSelectContactMobile
                 ' One line per contact, number first, for example "600111222;Name".
                 csv.WriteLine(li.SubItems(1).Text & ";" & li.Text)
             Next
-
-            csv.Close()
         End Using
         LOG.log.newLog(LOG.clsLogsEvent.eModoLog.messagebox, LOG.clsLogsEvent.eTipoLog._Info, UsrListView1.Items.Count & " Contactos del móvil exportado al fichero " & SaveFileDialog1.FileName, Nothing)
         LOG.log.newLog(LOG.clsLogsEvent.eModoLog.savefile, LOG.clsLogsEvent.eTipoLog._Info, "-------------------------------------------------------------------", Nothing)

@@ -132,7 +132,6 @@ Public Class frmSelectDestinario
         Dim sb As New frmAgenda
         AddHandler sb.SelectContacts, AddressOf VienedeAgenda
         sb.ShowDialog(Me)
-        RemoveHandler sb.SelectContacts, AddressOf VienedeAgenda
         sb.Dispose()
     End Sub
 

@@ -17,7 +17,6 @@ Public Class frmWebRegister
                 registrado = True
             End If
         Catch ex As Exception
-            registrado = False
         End Try
         If registrado Then
             RaiseEvent NewRegistro(usuario, clave)
