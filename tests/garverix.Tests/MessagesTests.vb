@@ -170,6 +170,11 @@ Public Class MessagesTests
         ' Monthly by week day: the third Thursday.
         n = Proxima(ctrTarea.tPeriodicidad.mensual, "10:00", #3/1/2031#, SinFin, "MensualEsDia", False, "MensualNumSemana", ctrTarea.tNumSemana.tercer, "MensualDiaSemana", ctrTarea.tDiasSemana.Jueves)
         Assert.Equal(#3/20/2031 10:00:00 AM#, n.FechaProximaTarea)
+        ' The same on whole days, and at midnight: still the Thursday, not the day before.
+        n.CalcularProximaTarea2()
+        Assert.Equal(#3/20/2031 10:00:00 AM#, n.FechaProximaTarea)
+        n = Proxima(ctrTarea.tPeriodicidad.mensual, "00:00", #3/1/2031#, SinFin, "MensualEsDia", False, "MensualNumSemana", ctrTarea.tNumSemana.tercer, "MensualDiaSemana", ctrTarea.tDiasSemana.Jueves)
+        Assert.Equal(#3/20/2031#, n.FechaProximaTarea)
 
         n = Proxima(ctrTarea.tPeriodicidad.anual, "10:00", #3/10/2031#, SinFin, "AnualDia", 25, "AnualMes", 12)
         Assert.True(n.HayTarea)
@@ -184,7 +189,10 @@ Public Class MessagesTests
         Assert.False(Proxima(ctrTarea.tPeriodicidad.semanal, "10:00", #3/10/2031#, #3/11/2031#, "cada", 1, "DiasSemana", 4 + 16).HayTarea)
 
         ' Last day of the month: a day the month lacks falls on its last day.
-        Assert.Equal(#4/30/2031 10:00:00 AM#, Proxima(ctrTarea.tPeriodicidad.mensual, "10:00", #4/10/2031#, SinFin, "MensualEsDia", True, "MensualDiaMes", 31).FechaProximaTarea)
+        Dim n = Proxima(ctrTarea.tPeriodicidad.mensual, "10:00", #4/10/2031#, SinFin, "MensualEsDia", True, "MensualDiaMes", 31)
+        Assert.Equal(#4/30/2031 10:00:00 AM#, n.FechaProximaTarea)
+        n.CalcularProximaTarea2()
+        Assert.Equal(#4/30/2031 10:00:00 AM#, n.FechaProximaTarea)
         Assert.Equal(#2/28/2031 10:00:00 AM#, Proxima(ctrTarea.tPeriodicidad.mensual, "10:00", #1/31/2031#, SinFin, "MensualEsDia", True, "MensualDiaMes", 30).FechaProximaTarea)
         Assert.Equal(#3/31/2031 10:00:00 AM#, Proxima(ctrTarea.tPeriodicidad.mensual, "10:00", #3/1/2031#, SinFin, "MensualEsDia", False, "MensualNumSemana", ctrTarea.tNumSemana.ultimo, "MensualDiaSemana", ctrTarea.tDiasSemana.Lunes).FechaProximaTarea)
 

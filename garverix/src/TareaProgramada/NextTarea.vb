@@ -226,11 +226,11 @@ A:
               ' until the date is not before fechaini.
               uTareaHasta = CDate(CStr(DayWeekOfMonth(Month(Now), Year(Now), TP.DR("MensualNumSemana"), TP.DR("MensualDiaSemana"))) & Chr(32) & Format(TP.DR("hora"), "HH:mm"))
 
-              uTareaHasta = Format(DateAdd("n", -1, uTareaHasta), "dd/MM/yyyy") & Chr(32) & Format(TP.DR("hora"), "HH:mm")
+              uTareaHasta = Format(uTareaHasta, "dd/MM/yyyy") & Chr(32) & Format(TP.DR("hora"), "HH:mm")
               If DateAdd("n", 1, uTareaHasta) < Now Then
                 uTareaHasta = CDate(CStr(DayWeekOfMonth(Month(DateAdd("m", 1, Now)), Year(DateAdd("m", 1, Now)), TP.DR("MensualNumSemana"), TP.DR("MensualDiaSemana"))) & Chr(32) & Format(TP.DR("hora"), "HH:mm"))
 
-                uTareaHasta = Format(DateAdd("n", -1, uTareaHasta), "dd/MM/yyyy") & Chr(32) & Format(TP.DR("hora"), "HH:mm")
+                uTareaHasta = Format(uTareaHasta, "dd/MM/yyyy") & Chr(32) & Format(TP.DR("hora"), "HH:mm")
 
               End If
               If TP.DR("fechaini") > uTareaHasta Then
@@ -239,7 +239,7 @@ A:
                 Do While TP.DR("fechaini") > uTareaHasta
                   uTareaHasta = CDate(CStr(DayWeekOfMonth(Month(DateAdd("m", dif, Now)), Year(DateAdd("m", dif, Now)), TP.DR("MensualNumSemana"), TP.DR("MensualDiaSemana"))) & Chr(32) & Format(TP.DR("hora"), "HH:mm"))
 
-                  uTareaHasta = Format(DateAdd("n", -1, uTareaHasta), "dd/MM/yyyy") & Chr(32) & Format(TP.DR("hora"), "HH:mm")
+                  uTareaHasta = Format(uTareaHasta, "dd/MM/yyyy") & Chr(32) & Format(TP.DR("hora"), "HH:mm")
                   dif = dif + 1
                 Loop
               End If
@@ -425,7 +425,7 @@ A:
 
 
             If TP.DR("mensualdiames") > uTareaHasta.Day Then
-              uTareaHasta = CDate(TP.DR("mensualdiames") & "/" & Format(iFechaIni, "MM/yyyy") & Chr(32) & "00:00")
+              uTareaHasta = CDate(Math.Min(TP.DR("mensualdiames"), Date.DaysInMonth(Year(iFechaIni), Month(iFechaIni))) & "/" & Format(iFechaIni, "MM/yyyy") & Chr(32) & "00:00")
               vFechaProximaTarea = uTareaHasta
               vHayTarea = uTareaHasta < TP.DR("fechafin")
             ElseIf TP.DR("mensualdiames") = uTareaHasta.Day Then
@@ -450,12 +450,12 @@ A:
           Else
             uTareaHasta = CDate(CStr(DayWeekOfMonth(Month(CDate(Format(Now(), "dd/MM/yyyy") & " 00:00")), Year(CDate(Format(Now(), "dd/MM/yyyy") & " 00:00")), TP.DR("MensualNumSemana"), TP.DR("MensualDiaSemana"))) & " 00:00")
 
-            uTareaHasta = Format(DateAdd("n", -1, uTareaHasta), "dd/MM/yyyy") & " 00:00"
+            uTareaHasta = Format(uTareaHasta, "dd/MM/yyyy") & " 00:00"
 
             If (DateAdd("n", 1, uTareaHasta) < CDate(Format(Now(), "dd/MM/yyyy") & " 00:00")) Then
               uTareaHasta = CStr(DayWeekOfMonth(Month(DateAdd("m", 1, CDate(Format(Now(), "dd/MM/yyyy") & " 00:00"))), Year(DateAdd("m", 1, CDate(Format(Now(), "dd/MM/yyyy") & " 00:00"))), TP.DR("MensualNumSemana"), TP.DR("MensualDiaSemana"))) & " 00:00"
 
-              uTareaHasta = Format(DateAdd("n", -1, uTareaHasta), "dd/MM/yyyy") & " 00:00"
+              uTareaHasta = Format(uTareaHasta, "dd/MM/yyyy") & " 00:00"
 
             End If
 
@@ -467,7 +467,7 @@ A:
               Do While TP.DR("fechaini") > uTareaHasta
                 uTareaHasta = CStr(DayWeekOfMonth(Month(DateAdd("m", dif, CDate(Format(Now(), "dd/MM/yyyy") & " 00:00"))), Year(DateAdd("m", dif, CDate(Format(Now(), "dd/MM/yyyy") & " 00:00"))), TP.DR("MensualNumSemana"), TP.DR("MensualDiaSemana"))) & " 00:00"
 
-                uTareaHasta = Format(DateAdd("n", -1, uTareaHasta), "dd/MM/yyyy") & " 00:00"
+                uTareaHasta = Format(uTareaHasta, "dd/MM/yyyy") & " 00:00"
                 dif = dif + 1
 
               Loop
@@ -544,9 +544,8 @@ B:
         End If
       End If
     End If
-    ' Every branch leaves FechaProximaTarea at midnight, which converts to a date-only string, so
-    ' the stored hora becomes its time of day.
-    vFechaProximaTarea = vFechaProximaTarea & chr(32) & TP.DR("hora")
+    ' The stored hora becomes the time of day of the date found.
+    vFechaProximaTarea = Format(vFechaProximaTarea, "dd/MM/yyyy") & Chr(32) & Format(TP.DR("hora"), "HH:mm")
   End Function
 
 End Class

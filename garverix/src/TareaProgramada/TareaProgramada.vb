@@ -125,9 +125,9 @@ Public Class TareasProgramadas
         Dim dsasoc As DataSet
         Dim vdr As DataRow
         With Conexiones.BBDD
-            ' True loads the same set as New(). False keeps only rows whose TareaProgramada column
+            ' False loads the same set as New(). True keeps only rows whose TareaProgramada column
             ' is -1.
-            If Activadas = True Then
+            If Activadas = False Then
                 dsasoc = .consulta("select * from TareasProgramadas where esevento=false")
             Else
                 dsasoc = .consulta("select * from TareasProgramadas where TareaProgramada=-1 and esevento=false")
