@@ -156,10 +156,11 @@ Public Class ctrAgenda
                 ltemp = Nothing
             Next
         Else
-            ' Single quotes are doubled so a search text containing an apostrophe still forms a
-            ' valid filter expression. The '*' wildcards make this a substring match on name or
-            ' number.
-            For Each c In _Contactos.Tables(0).Select("nombre like '*" & txtBuscarAgenda.Text.Trim.Replace("'", "''") & "*' or movil like '*" & txtBuscarAgenda.Text.Trim.Replace("'", "''") & "*'")
+            ' Single quotes are doubled and the pattern characters * % [ ] are bracketed, so any
+            ' search text forms a valid filter expression. The '*' wildcards make this a substring
+            ' match on name or number.
+            Dim buscar As String = System.Text.RegularExpressions.Regex.Replace(txtBuscarAgenda.Text.Trim.Replace("'", "''"), "[\[\]*%]", "[$0]")
+            For Each c In _Contactos.Tables(0).Select("nombre like '*" & buscar & "*' or movil like '*" & buscar & "*'")
                 Dim ltemp As ListViewItem = UsrListView1.Items.Add(c("nombre"))
                 ltemp.Tag = c
                 ltemp.ImageIndex = 0
@@ -181,11 +182,11 @@ Public Class ctrAgenda
         Dim mostrarTodo As String = cg.read(clsConfig.TipoConfig.usuario, "agendamostrar")
         cg = Nothing
         ' Index 2 lists the groups themselves instead of contacts. A negative index means nothing
-        ' has been selected yet and is treated as "all contacts".
+        ' has been selected yet and, like index 0 ("Nuevo Grupo"), is treated as "all contacts".
         If cmbGruposLocal.SelectedIndex = 2 Then
             refreshListasEnAgenda()
         ElseIf mostrarTodo = "1" Then
-            If cmbGruposLocal.SelectedIndex = 1 Or cmbGruposLocal.SelectedIndex < 0 Then
+            If cmbGruposLocal.SelectedIndex < 2 Then
                 _Contactos = Conexiones.BBDD.consulta("select idcontacto,trim(apellidos & ', ' & nombre) as nombre,movil from contactos order by nombre")
             Else
                 ' The group id comes from _GrupoLocales at the combo index minus 3.
@@ -193,7 +194,7 @@ Public Class ctrAgenda
             End If
             refreshContactos()
         Else
-            If cmbGruposLocal.SelectedIndex = 1 Or cmbGruposLocal.SelectedIndex < 0 Then
+            If cmbGruposLocal.SelectedIndex < 2 Then
                 _Contactos = Conexiones.BBDD.consulta("select idcontacto,trim(nombre & ' ' & apellidos) as nombre,movil from contactos order by nombre")
             Else
                 _Contactos = Conexiones.BBDD.consulta("select c.idcontacto,trim(c.nombre & ' ' & c.apellidos) as nombre,movil from contactos as c,Rel_ListaContactos_Contactos as r WHERE r.idContacto=c.IdContacto AND r.IdListaContactos=" & _GrupoLocales(cmbGruposLocal.SelectedIndex - 3) & " order by nombre")
@@ -624,7 +625,11 @@ Public Class ctrAgenda
             ' double click according to the help text.
             If sender.SelectedItems.count > 1 Then
                 For Each lt As ListViewItem In sender.SelectedItems
-                    Texto &= "; " & lt.Text & " <" & lt.Tag("movil") & ">"
+                    If lt.ImageIndex = 0 Then
+                        Texto &= "; " & lt.Text & " <" & lt.Tag("movil") & ">"
+                    Else
+                        Texto &= "; " & lt.Text
+                    End If
                 Next
                 If Texto.Length > 2 Then
                     ' Every part starts with "; ", and Mid from 3 drops the first separator: ";

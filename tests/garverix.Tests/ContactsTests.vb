@@ -270,6 +270,35 @@ Public Class ContactsTests
         Assert.Equal("Nora", New Lista(idL).Contactos().Item(0).DR("nombre"))
     End Sub
 
+    ''' <summary>
+    ''' The side agenda: a search with pattern characters, a group's header and members sent with
+    ''' Enter, and a contacts reload while the combo stays on "Nuevo Grupo".
+    ''' </summary>
+    <Fact>
+    Public Sub Agenda_BuscarYEnviarUnGrupo()
+        Dim id As Long = NuevoContacto("Tienda 2*3", "", "0034600111222").DR("idcontacto")
+        NuevoContacto("Ana", "Ruiz", "0034611222333")
+        Assert.True(New Lista(CLng(NuevaLista("Amigos").DR("idlistacontactos"))).addContacto(id))
+        Dim a As New ctrAgenda
+        Dim lista As ListView = Ctl(a, "UsrListView1")
+        Dim grupos As ComboBox = Ctl(a, "cmbGruposLocal")
+        a.loadListas()
+        CType(Ctl(a, "txtBuscarAgenda"), TextBox).Text = "2*3"
+        a.refreshContactos()
+        Assert.Equal("Tienda 2*3", lista.Items.Cast(Of ListViewItem).Single().Text)
+        grupos.SelectedIndex = 3
+        Assert.Equal(2, lista.Items.Count)
+        Assert.NotEqual(IntPtr.Zero, lista.Handle) ' a list keeps a selection once it is created
+        For Each it As ListViewItem In lista.Items
+            it.Selected = True
+        Next
+        Assert.Equal(2, lista.SelectedItems.Count)
+        Llamar(a, "UsrListView1_KeyUp", lista, New KeyEventArgs(Keys.Enter))
+        SinMensajes(Sub() grupos.SelectedIndex = 0)
+        a.loadContactos()
+        Assert.Equal(2, lista.Items.Count)
+    End Sub
+
     <Fact>
     Public Sub Exportar_BusquedaYGrupoAFichero()
         Dim id As Long = NuevoContacto("Ana", "Ruiz", "0034600111222").DR("idcontacto")
