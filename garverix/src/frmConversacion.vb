@@ -292,7 +292,7 @@ Public Class frmConversacion
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim objMelbetoXML As New dcXMLSendNet.XMLSendClass
-        Dim objCuenta As Cuenta
+        Dim objCuenta As Cuenta = (New Cuentas).CuentaImap
         objMelbetoXML.Usuario = objCuenta.DR.Item("usuario")
         Dim objCrypt As New clsCrypt(clsCrypt.Providers.Rijndael)
         objMelbetoXML.Clave = objCrypt.Decrypt(objCuenta.DR.Item("clave"), "ENCRYPTION_KEY_PLACEHOLDER")

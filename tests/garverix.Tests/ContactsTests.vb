@@ -29,17 +29,17 @@ Public Class ContactsTests
     End Sub
 
     ''' <summary>A control or field of a form, by its designer name.</summary>
-    Private Shared Function Ctl(ByVal o As Object, ByVal nombre As String) As Object
+    Friend Shared Function Ctl(ByVal o As Object, ByVal nombre As String) As Object
         Dim p = o.GetType().GetProperty(nombre, Miembros)
         Return If(p IsNot Nothing, p.GetValue(o, Nothing), o.GetType().GetField(nombre, Miembros).GetValue(o))
     End Function
 
-    Private Shared Sub Llamar(ByVal o As Object, ByVal metodo As String, ParamArray args As Object())
+    Friend Shared Sub Llamar(ByVal o As Object, ByVal metodo As String, ParamArray args As Object())
         o.GetType().GetMethod(metodo, Miembros).Invoke(o, args)
     End Sub
 
     ''' <summary>Runs accion, answering OK to every message box it shows.</summary>
-    Private Shared Sub SinMensajes(ByVal accion As Action)
+    Friend Shared Sub SinMensajes(ByVal accion As Action)
         Dim t As New System.Windows.Forms.Timer With {.Interval = 300}
         AddHandler t.Tick, Sub()
                                For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()

@@ -36,7 +36,7 @@ Public Class ServidorGateway
 
     Public Sub New()
         Directory.CreateDirectory(Carpeta)
-        For Each alta In {"prueba clave1 50", "pobre clave2 1", "informe clave3 10", "listas clave4 0", "multimedia clave5 0", "rota clave6 5", "enlace clave7 1"}
+        For Each alta In {"prueba clave1 50", "pobre clave2 1", "informe clave3 10", "listas clave4 0", "multimedia clave5 0", "rota clave6 5", "enlace clave7 1", "respuesta clave8 1"}
             Dim p = Lanzar("--alta " & alta)
             p.WaitForExit()
             Assert.Equal(0, p.ExitCode)
@@ -59,7 +59,7 @@ Public Class ServidorGateway
         ' clsHTTP's GET never closes its response, which keeps a connection of the pool busy; here
         ' every redirected host shares the one 127.0.0.1 pool, whose default size is 2.
         ServicePointManager.DefaultConnectionLimit = 50
-        For Each prefijo In {"https://platform.example/", "https://www.smsplatform.example/", "https://www.sms-gateway.example/", "http://dms.example/"}
+        For Each prefijo In {"https://platform.example/", "https://www.smsplatform.example/", "https://www.sms-gateway.example/", "https://www.smsgateway.example/", "http://dms.example/"}
             WebRequest.RegisterPrefix(prefijo, New Desvio)
         Next
     End Sub
@@ -217,6 +217,24 @@ Public Class GatewayTests
                 Using b As New ctrBandejaSalida
                     b.GetType().GetMethod("enviarSMSBandejaSalida", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(b, {False, False})
                 End Using
+            End Sub)
+    End Sub
+
+    ''' <summary>A reply typed in the conversation window goes out through the receiving account.</summary>
+    <Fact>
+    Public Sub Conversacion_RespuestaConLaCuentaDeRecepcion()
+        ConBaseDatos(
+            Sub()
+                Call New Cuentas().SetCuentaImap(NuevaCuenta("respuesta", "clave8", srv.Host))
+                Using f As New frmConversacion
+                    f.cargar("600000009", "MelbetoSMS", "Ana")
+                    ContactsTests.Ctl(f, "txtTexto").Text = "Hola"
+                    ContactsTests.SinMensajes(Sub() ContactsTests.Llamar(f, "Button1_Click", Nothing, Nothing))
+                End Using
+                Dim env = Filas("select * from Enviados")
+                Assert.Equal(1, env.Count)
+                Assert.Equal("respuesta", env(0)!crem)
+                Assert.Equal("600000009", env(0)!destinatario)
             End Sub)
     End Sub
 
