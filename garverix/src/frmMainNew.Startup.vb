@@ -513,12 +513,12 @@ Partial Public Class frmMainNew
     Private Sub EliminarBaseDeToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EliminarBaseDeToolStripMenuItem.Click
         If SecurityD.SecurityD.SolicitarAcceso = False Then Exit Sub
         If _EstamosEnviando Then Exit Sub
-        Dim pre As New clsPrerequisitos
-        If (pre.PathProgram & "\backup\bdMelbetoMensajes.mdb").ToLower = SaveFileDialog1.FileName.ToLower Then
-            MsgBox("Esta Base de datos esta usada actualmente." & vbCrLf & "Modifique la Base de Datos antes de eliminarla", MsgBoxStyle.Exclamation, ApplicationName)
-            Exit Sub
-        End If
         If OpenFileDialog1.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+            ' Both are compared as full paths, as the stored pathdb can hold doubled separators.
+            If System.IO.Path.GetFullPath((New clsConfig).read(clsConfig.TipoConfig.usuario, "pathdb").Replace("\", System.IO.Path.DirectorySeparatorChar)).ToLower = System.IO.Path.GetFullPath(OpenFileDialog1.FileName).ToLower Then
+                MsgBox("Esta Base de datos esta usada actualmente." & vbCrLf & "Modifique la Base de Datos antes de eliminarla", MsgBoxStyle.Exclamation, ApplicationName)
+                Exit Sub
+            End If
             If MsgBox("¿Está seguro que desea eliminar esta Base de Datos?", MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question, ApplicationName) <> MsgBoxResult.Yes Then
                 'no hacemos nada
             Else
