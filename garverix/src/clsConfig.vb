@@ -70,9 +70,10 @@ Public Class clsConfig
     Public Function remove(ByVal tipo As TipoConfig, ByVal clave As String) As Boolean
         Select Case tipo
             Case TipoConfig.global
-                ' The branches remove different things: under HKLM a subkey named clave, under
-                ' HKCU a value named clave.
-                Registry.LocalMachine.DeleteSubKey(STRREGKEY + "\" + clave)
+                ' Both branches remove the value named clave, as write stores it.
+                Using regclave As RegistryKey = Registry.LocalMachine.OpenSubKey(STRREGKEY, True)
+                    regclave.DeleteValue(clave)
+                End Using
             Case TipoConfig.usuario
                 Using regclave As RegistryKey = Registry.CurrentUser.OpenSubKey(STRREGKEY, True)
                     regclave.DeleteValue(clave)

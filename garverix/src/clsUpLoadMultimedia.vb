@@ -50,7 +50,7 @@ Public Class clsUpLoadMultimedia
         Else
             ' The first character selects the reply form: "E" followed by a numeric code is an
             ' error, and anything else is read as three '|'-separated numbers.
-            Select Case Res.ContenidoWeb.Substring(0, 1).ToUpper
+            Select Case Left(Res.ContenidoWeb, 1).ToUpper
                 Case "E"
                     ' The text after "E" converts straight to the enum, so "E2" gives MAILBOX and
                     ' is logged as "2 - Creación buzón".
@@ -105,9 +105,17 @@ Public Class clsUpLoadMultimedia
         _TipoMultimedia = TipoMultimedia
         _fileUpload = fileUpload
 
-        ' WebClient.UploadFile throws WebException on network or HTTP failure, and that exception
-        ' leaves this method instead of setting NumError.
-        Dim response As Byte() = client.UploadFile("https://platform.example/dms/upload.php?u=" & cuenta.DR("usuario") & "&p=" & enc.Decrypt(cuenta.DR("clave"), "ENCRYPTION_KEY_PLACEHOLDER") & "&s=DMS", _fileUpload)
+        ' WebClient.UploadFile throws WebException on network or HTTP failure, which is an UNKNOWN
+        ' error.
+        Dim response As Byte()
+        Try
+            response = client.UploadFile("https://platform.example/dms/upload.php?u=" & cuenta.DR("usuario") & "&p=" & enc.Decrypt(cuenta.DR("clave"), "ENCRYPTION_KEY_PLACEHOLDER") & "&s=DMS", _fileUpload)
+        Catch ex As WebException
+            structResp.HayError = True
+            structResp.NumError = eError.UNKNOWN
+            LOG.log.newLog(LOG.clsLogsEvent.eModoLog.showFileDebug, LOG.clsLogsEvent.eTipoLog._Error, "Error[envío multimedia]: " & structResp.NumError & " - " & ex.Message)
+            Return structResp
+        End Try
         enc = Nothing
 
         'Buscamos el code de envio a las plataformas
@@ -116,9 +124,8 @@ Public Class clsUpLoadMultimedia
         ' trailing newline.
         strResp = strResp.Replace(vbLf, "").Replace(vbCr, "")
 
-        ' A reply starting with neither "O" nor "E" returns HayError = False with CodeFile
-        ' Nothing.
-        Select Case strResp.Substring(0, 1).ToUpper
+        ' A reply starting with neither "O" nor "E", or an empty one, is an UNKNOWN error.
+        Select Case Left(strResp, 1).ToUpper
             Case "O"
                 structResp.HayError = False
                 'OK: 0, [0(NO_YA_SUBIDO)-1(YA_ESTABA_SUBIDO)] : Codigo Fichero
@@ -174,6 +181,9 @@ Public Class clsUpLoadMultimedia
 
                 strError = "Error[envío multimedia]: " & structResp.NumError & " - " & strError
                 LOG.log.newLog(LOG.clsLogsEvent.eModoLog.showFileDebug, LOG.clsLogsEvent.eTipoLog._Error, strError)
+            Case Else
+                structResp.HayError = True
+                structResp.NumError = eError.UNKNOWN
         End Select
 
         Return structResp

@@ -19,6 +19,7 @@ Public Class frmResponder
         ' The box is disabled, so recipients come only from code that fills it.
         If txtDestinatarios.Text = "" Then
             MsgBox("No hay destinatarios", MsgBoxStyle.Critical, ApplicationName)
+            Me.DialogResult = Windows.Forms.DialogResult.None
             Exit Sub
         End If
 
@@ -27,6 +28,7 @@ Public Class frmResponder
             CtrEnvioTexto1.Focus()
             ' Focusing the control first lets focus move on into its message box.
             CtrEnvioTexto1.txtMensaje.Focus()
+            Me.DialogResult = Windows.Forms.DialogResult.None
             Exit Sub
         End If
 
