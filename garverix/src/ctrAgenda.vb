@@ -779,9 +779,10 @@ Public Class ctrAgenda
         UsrListView4.Items.Clear()
         Dim imagen As Integer = 5
 
-        ' '%' wildcards with doubled quotes. An empty search gives '%%' and lists every cached
-        ' row. Only the number filter uses trimmed text.
-        For Each r As DataRow In _cacheAgendaMovil.Select("nombre like '%" & TextBox1.Text.Replace("'", "''") & "%' or movil like '%" & TextBox1.Text.Trim.Replace("'", "''") & "%'")
+        ' '%' wildcards with doubled quotes and the pattern characters bracketed, as in
+        ' refreshContactos. An empty search gives '%%' and lists every cached row. Only the number
+        ' filter uses trimmed text.
+        For Each r As DataRow In _cacheAgendaMovil.Select("nombre like '%" & System.Text.RegularExpressions.Regex.Replace(TextBox1.Text.Replace("'", "''"), "[\[\]*%]", "[$0]") & "%' or movil like '%" & System.Text.RegularExpressions.Regex.Replace(TextBox1.Text.Trim.Replace("'", "''"), "[\[\]*%]", "[$0]") & "%'")
             If r("Store") = "SM" Then imagen = 4 Else imagen = 5
             If Trim(r("nombre")) = "" Then
                 Dim ltemp As ListViewItem = UsrListView4.Items.Add(r("movil"))
