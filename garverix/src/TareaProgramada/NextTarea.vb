@@ -226,11 +226,9 @@ A:
               ' until the date is not before fechaini.
               uTareaHasta = CDate(CStr(DayWeekOfMonth(Month(Now), Year(Now), TP.DR("MensualNumSemana"), TP.DR("MensualDiaSemana"))) & Chr(32) & Format(TP.DR("hora"), "HH:mm"))
 
-              uTareaHasta = Format(uTareaHasta, "dd/MM/yyyy") & Chr(32) & Format(TP.DR("hora"), "HH:mm")
               If DateAdd("n", 1, uTareaHasta) < Now Then
                 uTareaHasta = CDate(CStr(DayWeekOfMonth(Month(DateAdd("m", 1, Now)), Year(DateAdd("m", 1, Now)), TP.DR("MensualNumSemana"), TP.DR("MensualDiaSemana"))) & Chr(32) & Format(TP.DR("hora"), "HH:mm"))
 
-                uTareaHasta = Format(uTareaHasta, "dd/MM/yyyy") & Chr(32) & Format(TP.DR("hora"), "HH:mm")
 
               End If
               If TP.DR("fechaini") > uTareaHasta Then
@@ -239,7 +237,6 @@ A:
                 Do While TP.DR("fechaini") > uTareaHasta
                   uTareaHasta = CDate(CStr(DayWeekOfMonth(Month(DateAdd("m", dif, Now)), Year(DateAdd("m", dif, Now)), TP.DR("MensualNumSemana"), TP.DR("MensualDiaSemana"))) & Chr(32) & Format(TP.DR("hora"), "HH:mm"))
 
-                  uTareaHasta = Format(uTareaHasta, "dd/MM/yyyy") & Chr(32) & Format(TP.DR("hora"), "HH:mm")
                   dif = dif + 1
                 Loop
               End If
@@ -450,12 +447,10 @@ A:
           Else
             uTareaHasta = CDate(CStr(DayWeekOfMonth(Month(CDate(Format(Now(), "dd/MM/yyyy") & " 00:00")), Year(CDate(Format(Now(), "dd/MM/yyyy") & " 00:00")), TP.DR("MensualNumSemana"), TP.DR("MensualDiaSemana"))) & " 00:00")
 
-            uTareaHasta = Format(uTareaHasta, "dd/MM/yyyy") & " 00:00"
 
             If (DateAdd("n", 1, uTareaHasta) < CDate(Format(Now(), "dd/MM/yyyy") & " 00:00")) Then
               uTareaHasta = CStr(DayWeekOfMonth(Month(DateAdd("m", 1, CDate(Format(Now(), "dd/MM/yyyy") & " 00:00"))), Year(DateAdd("m", 1, CDate(Format(Now(), "dd/MM/yyyy") & " 00:00"))), TP.DR("MensualNumSemana"), TP.DR("MensualDiaSemana"))) & " 00:00"
 
-              uTareaHasta = Format(uTareaHasta, "dd/MM/yyyy") & " 00:00"
 
             End If
 
@@ -467,7 +462,6 @@ A:
               Do While TP.DR("fechaini") > uTareaHasta
                 uTareaHasta = CStr(DayWeekOfMonth(Month(DateAdd("m", dif, CDate(Format(Now(), "dd/MM/yyyy") & " 00:00"))), Year(DateAdd("m", dif, CDate(Format(Now(), "dd/MM/yyyy") & " 00:00"))), TP.DR("MensualNumSemana"), TP.DR("MensualDiaSemana"))) & " 00:00"
 
-                uTareaHasta = Format(uTareaHasta, "dd/MM/yyyy") & " 00:00"
                 dif = dif + 1
 
               Loop
