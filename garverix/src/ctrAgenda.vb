@@ -156,10 +156,9 @@ Public Class ctrAgenda
                 ltemp = Nothing
             Next
         Else
-            ' Single quotes are doubled and the pattern characters * % [ ] are bracketed, so any
-            ' search text forms a valid filter expression. The '*' wildcards make this a substring
-            ' match on name or number.
-            Dim buscar As String = System.Text.RegularExpressions.Regex.Replace(txtBuscarAgenda.Text.Trim.Replace("'", "''"), "[\[\]*%]", "[$0]")
+            ' TextoLike makes any search text a valid filter expression. The '*' wildcards make this
+            ' a substring match on name or number.
+            Dim buscar As String = TextoLike(txtBuscarAgenda.Text.Trim)
             For Each c In _Contactos.Tables(0).Select("nombre like '*" & buscar & "*' or movil like '*" & buscar & "*'")
                 Dim ltemp As ListViewItem = UsrListView1.Items.Add(c("nombre"))
                 ltemp.Tag = c
@@ -177,6 +176,10 @@ Public Class ctrAgenda
         UsrListView1_SelectedIndexChanged(Nothing, Nothing)
         Me.Cursor = Cursors.Default
     End Sub
+    ''' <summary>The text as a literal inside a LIKE filter: quotes doubled, * % [ ] bracketed.</summary>
+    Private Shared Function TextoLike(ByVal texto As String) As String
+        Return System.Text.RegularExpressions.Regex.Replace(texto.Replace("'", "''"), "[\[\]*%]", "[$0]")
+    End Function
     Public Sub loadContactos()
         Dim cg As New clsConfig
         Dim mostrarTodo As String = cg.read(clsConfig.TipoConfig.usuario, "agendamostrar")
@@ -779,10 +782,9 @@ Public Class ctrAgenda
         UsrListView4.Items.Clear()
         Dim imagen As Integer = 5
 
-        ' '%' wildcards with doubled quotes and the pattern characters bracketed, as in
-        ' refreshContactos. An empty search gives '%%' and lists every cached row. Only the number
-        ' filter uses trimmed text.
-        For Each r As DataRow In _cacheAgendaMovil.Select("nombre like '%" & System.Text.RegularExpressions.Regex.Replace(TextBox1.Text.Replace("'", "''"), "[\[\]*%]", "[$0]") & "%' or movil like '%" & System.Text.RegularExpressions.Regex.Replace(TextBox1.Text.Trim.Replace("'", "''"), "[\[\]*%]", "[$0]") & "%'")
+        ' '%' wildcards around TextoLike. An empty search gives '%%' and lists every cached row.
+        ' Only the number filter uses trimmed text.
+        For Each r As DataRow In _cacheAgendaMovil.Select("nombre like '%" & TextoLike(TextBox1.Text) & "%' or movil like '%" & TextoLike(TextBox1.Text.Trim) & "%'")
             If r("Store") = "SM" Then imagen = 4 Else imagen = 5
             If Trim(r("nombre")) = "" Then
                 Dim ltemp As ListViewItem = UsrListView4.Items.Add(r("movil"))
